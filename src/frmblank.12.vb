@@ -15,7 +15,6 @@ Imports Microsoft.Web.WebView2.Core
 Partial Public Class frmblank
     Inherits System.Windows.Forms.Form
 
-    Const version As String = "Branotix v3.7.2.6"
 
     ' webview2
 

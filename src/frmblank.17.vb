@@ -444,6 +444,27 @@ Partial Public Class frmblank
         frmmp4tube.mutevolumes()
     End Sub
 
+    Private Sub mixvolumesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles mixvolumesToolStripMenuItem.Click
+        frmmp4tube.mixvolumes()
+    End Sub
+
+    Private Sub PlayRandomFramesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PlayRandomFramesToolStripMenuItem.Click
+        frmmp4tube.playrandomframes()
+    End Sub
+
+    ''' <summary>
+    ''' Switches this tile between UI modes 0 and 1; frmmp4tube.changeuimode and F3 click this
+    ''' item.
+    ''' </summary>
+    Private Sub changeuimodetoolstripmenuitem_Click(sender As Object, e As EventArgs) Handles changeuimodetoolstripmenuitem.Click
+        If uimode = 0 Then
+            uimode = 1
+        ElseIf uimode = 1 Then
+            uimode = 0
+        End If
+        uimodefunction()
+    End Sub
+
     Private Sub saveplaylistToolStripMenuItem6_Click(sender As Object, e As EventArgs) Handles saveplaylistToolStripMenuItem6.Click
         saveplaylist()
     End Sub

@@ -25,7 +25,6 @@ Imports System.Security.Principal
 Imports Microsoft.Web.WebView2
 Imports Microsoft.Web.WebView2.Core
 Imports System.Web.WebPages
-Imports Interop
 Imports System.Web.HttpServerUtility
 
 Imports System.Data.OleDb
@@ -42,26 +41,27 @@ Partial Public Class frmblank
     Dim sortvar As Integer = 0
     Dim discplayfunctionsvar As Integer = 0
 
-    Dim webviewinstalled As Boolean = False
-    Dim wb2c As New Microsoft.Web.WebView2.WinForms.WebView2()
+    Public webviewinstalled As Boolean = False
+    Public wb2c As New Microsoft.Web.WebView2.WinForms.WebView2()
 
     Dim pdfdoc As New PdfDocument
     Dim pagesprint As Integer
     Dim disccontrol As Integer = 0
     Dim docvar As Integer = 0
-    Dim lastvar As Integer = 0
+    Public lastvar As Integer = 0
     Dim count1 As Integer = 1
     Private count2 As Integer = 1
-    Dim tempvar As Integer = 0
-    Dim selection0 As Integer = -1
+    Public tempvar As Integer = 0
+    Public selection0 As Integer = -1
     Dim bm As Bitmap
     Dim zoomratio As Double = 1.05
+    Dim webbrowservar As Integer = 0
     Dim webskip As Integer = 0
     Dim totaltimevar As String = "00:00:00"
     Dim myplayerstatus As String = "Ready"
     Dim isInitializing As Boolean = True
     Dim playorder As Integer = 0
-    Dim NewGrid As New CustomDataGridView
+    Public NewGrid As New CustomDataGridView
     Dim thumbimages As New List(Of Bitmap)
     Dim playratevar As Double = 1
 
@@ -72,18 +72,18 @@ Partial Public Class frmblank
     Dim playvar3 As Integer = 4
     Dim pausevar As Integer = 0
     Dim playlistitemnumber As Integer = 0
-    Dim volume As Integer = 100
+    Public volume As Integer = 100
     Dim startvalue As Integer = 0
     Dim newlist As New List(Of String)
     Dim pictureFileList0 As New List(Of String)
-    Dim pictureFileList As New List(Of String)
-    Dim pictureFileList2 As New List(Of String)
-    Dim var5 As Integer = 0
+    Public pictureFileList As New List(Of String)
+    Public pictureFileList2 As New List(Of String)
+    Public var5 As Integer = 0
     Dim setbordervar As Integer = 0
-    Dim uimode As Integer = 0
+    Public uimode As Integer = 0
     Dim filelocation As String = "Nothing Selected"
-    Dim volvar As Integer = 0
-    Dim playlistmode As Integer = 3
+    Public volvar As Integer = 0
+    Public playlistmode As Integer = 3
     Dim workinglink As String = ".com/watch?v="
     Dim sourcevar As String = "https://www.google.com/"
     Dim skipvar As Integer = 0
@@ -101,13 +101,13 @@ Partial Public Class frmblank
     Dim gallerytypes2 As String = "Image/Audio/Video media files (*.m4a; *.mp3; *.wav; *.mp4; *.m4v; *.gif; *.jpg; *.jpeg; *.png; *.bmp; *.ico)|*.m4a; *.mp3; *.wav; *.mp4; *.m4v; *.gif; *.jpg; *.jpeg; *.png; *.bmp; *.ico"
     Dim documentfiletypes As String = "Document files (*.pdf; *.doc; *.docx; *.html; *.htm; *.xls; *.xlsx; *.ods; *.txt)|*.pdf; *.doc; *.docx; *.html; *.htm; *.xls; *.xlsx; *.ods; *.txt"
     Dim pdffiles As String = "PDF Document files (*.pdf)|*.pdf"
-    Dim webbrowser1control As New CustomWebBrowser 'create new instance
-    Dim Tabcontrol1 As New CustomTabControl 'create new instance
+    Public webbrowser1control As New CustomWebBrowser 'create new instance
+    Public Tabcontrol1 As New CustomTabControl 'create new instance
     Dim tabpage1 As New CustomTabPage
     Dim pluspage As New CustomTabPage
-    Dim AxAcroPDF1 As New DocumentViewer
+    Public AxAcroPDF1 As New DocumentViewer
     Dim panel2 As New CustomPanel
-    Dim bookmarks As New ToolStrip()
+    Public bookmarks As New ToolStrip()
     Dim addbutton As New ToolStripButton()
     Dim minusbutton As New ToolStripButton()
     Dim tabbutton As New ToolStripButton()

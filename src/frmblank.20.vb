@@ -11,8 +11,6 @@ Partial Public Class frmblank
 
 
 
-    Declare Function ReleaseCapture Lib "user32.dll" Alias "ReleaseCapture" () As Boolean
-    Declare Function SendMessage Lib "user32.dll" Alias "SendMessage" (ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     Private Const WM_NCLBUTTONDOWN As Integer = &HA1
 
 

@@ -131,6 +131,11 @@ Partial Public Class frmblank
     Public Shared pagenum00 As Integer
     Public Shared font00 As System.Drawing.Font
     Public Shared color00 As System.Drawing.Color
+    Public Shared pdfpoint As Point
+    Public Shared previousxvaltxt As Integer
+    Public Shared previousyvaltxt As Integer
+    Public Shared previousxvalpic As Integer
+    Public Shared previousyvalpic As Integer
     Public Shared vscroll0 As Integer
     Public Shared hscroll0 As Integer
     Public hlssource As String

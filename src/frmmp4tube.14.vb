@@ -17,7 +17,6 @@ Imports Microsoft.WindowsAPICodePack.Shell
 Partial Public Class frmmp4tube
     Inherits System.Windows.Forms.Form
 
-    Public Shared Property Cover As Form
 
 
     ''' <summary>

@@ -9,7 +9,6 @@ Imports System.Threading
 Partial Public Class frmmp4tube
     Inherits System.Windows.Forms.Form
 
-    Shared Property Cover() As Form 'Shadow and cover
 
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
@@ -22,8 +21,6 @@ Partial Public Class frmmp4tube
             SelectRectangle()
         End If
     End Sub
-    Shared Property IsSelecting() As Boolean
-    Shared Property SelectedRectangle() As Rectangle
     Public Shared Function SelectRectangle() As Rectangle
         Try
 

@@ -617,6 +617,6 @@ Partial Public Class frmmp4tube
             var1 = 0
         End If
         ' Dragging is skipped while any resize direction is active.
-        If resizeDir = ResizeDirection.Nodir AndAlso var1 = 0 Then MoveForm()
+        If resizeDir = ResizeDirection.None AndAlso var1 = 0 Then MoveForm()
     End Sub
 End Class

@@ -8,11 +8,7 @@ Partial Public Class frmmp4tube
     Shared sry As String = ""
     Shared srx As String = ""
     Shared ScreenRecorder As New CSScreenRecorder.ScreenRecorder("", "")
-    Public Shared Property Shadow As Form = New Form()
-    Public Shared Property Cover As Form = New Form()
     Public Shared CoverBitMaps As List(Of Bitmap) = New List(Of Bitmap)()
-    Public Shared Property SelectedRectangle As Rectangle
-    Public Shared Property IsSelecting As Boolean = False
 
     Public Shared webbrowservar As Integer = 0
     Public Shared done As Boolean = False

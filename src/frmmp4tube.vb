@@ -70,8 +70,8 @@ Partial Public Class frmmp4tube
     ''' One Shadow and one Cover exist for all instances of this form. Assigning a new form to
     ''' either field moves the Handles-bound event handlers over to that form.
     ''' </summary>
-    Friend Shared WithEvents Shadow As Form
-    Friend Shared WithEvents Cover As Form
+    Friend Shared WithEvents Shadow As Form = New Form()
+    Friend Shared WithEvents Cover As Form = New Form()
 
     Dim ImageCount As Integer
 
