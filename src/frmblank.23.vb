@@ -141,9 +141,9 @@ Partial Public Class frmblank
     ''' Scales the picture about its centre.
     ''' </summary>
     Private Sub zoompicture(ratio As Double)
+        Dim bounds As Rectangle = PictureBox1.Bounds
         PictureBox1.Dock = DockStyle.None
-        Dim newsize As New Size(CInt(PictureBox1.Width * ratio), CInt(PictureBox1.Height * ratio))
-        PictureBox1.Location = New Point(PictureBox1.Left - (newsize.Width - PictureBox1.Width) \ 2, PictureBox1.Top - (newsize.Height - PictureBox1.Height) \ 2)
-        PictureBox1.Size = newsize
+        Dim newsize As New Size(CInt(bounds.Width * ratio), CInt(bounds.Height * ratio))
+        PictureBox1.Bounds = New Rectangle(bounds.X - (newsize.Width - bounds.Width) \ 2, bounds.Y - (newsize.Height - bounds.Height) \ 2, newsize.Width, newsize.Height)
     End Sub
 End Class

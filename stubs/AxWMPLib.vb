@@ -84,6 +84,8 @@ Namespace WMPLib
 
     Public Class WMPPlaylist
         Friend ReadOnly Items As New List(Of WMPMedia)
+        ''' <summary>True while the list was read from an .m3u file, which is read-only.</summary>
+        Friend FromFile As Boolean
 
         Public ReadOnly Property count As Integer
             Get
@@ -97,8 +99,9 @@ Namespace WMPLib
             End Get
         End Property
 
+        ''' <summary>Empties the list, unless it was read from a playlist file.</summary>
         Public Sub clear()
-            Items.Clear()
+            If Not FromFile Then Items.Clear()
         End Sub
     End Class
 
@@ -304,7 +307,8 @@ Namespace AxWMPLib
             End Get
             Set(value As String)
                 _url = If(value, "")
-                _playlist.clear()
+                _playlist.Items.Clear()
+                _playlist.FromFile = False
                 If _url = "" Then
                     Open(Nothing)
                     Return
@@ -313,6 +317,7 @@ Namespace AxWMPLib
                     For Each entry As String In ReadPlaylist(_url)
                         _playlist.Items.Add(New WMPMedia(entry))
                     Next
+                    _playlist.FromFile = True
                 Else
                     _playlist.Items.Add(New WMPMedia(_url))
                 End If

@@ -1,0 +1,123 @@
+Imports System.Drawing.Imaging
+Imports Branotix
+
+''' <summary>
+''' The tile's jobs, through frmblank as frmmp4tube opens it: Show runs its Load, which picks
+''' the mode from loading.
+''' </summary>
+Public Class TileTests
+    Implements IDisposable
+
+    Private ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "branotix-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly tiles As New List(Of frmblank)
+
+    Public Sub New()
+        Directory.CreateDirectory(folder)
+    End Sub
+
+    Private Function MakeFile(name As String) As String
+        Dim file As String = Path.Combine(folder, name)
+        If name.EndsWith(".png") OrElse name.EndsWith(".gif") Then
+            Using bmp As New Bitmap(64, 48)
+                bmp.Save(file, If(name.EndsWith(".gif"), ImageFormat.Gif, ImageFormat.Png))
+            End Using
+        Else
+            IO.File.WriteAllBytes(file, New Byte(15) {})
+        End If
+        Return file
+    End Function
+
+    Private Function OpenTile(loading As Integer, files As List(Of String), Optional playlist As String = Nothing) As frmblank
+        Dim tile As New frmblank(loading)
+        tile.loading = loading
+        tile.pictureFileList = files
+        tile.playlistfilepath = playlist
+        frmblank.pictureFolder = folder
+        tiles.Add(tile)
+        tile.Show()
+        Application.DoEvents()
+        Return tile
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each tile In tiles
+            tile.Dispose()
+        Next
+        Directory.Delete(folder, True)
+    End Sub
+
+    <Fact>
+    Public Sub APictureOpensInThePictureBox()
+        Dim picture As String = MakeFile("a.png")
+        Dim tile = OpenTile(1, New List(Of String) From {picture})
+        Assert.True(tile.PictureBox1.Visible)
+        Assert.Equal(picture, tile.PictureBox1.ImageLocation)
+        Assert.Equal("", tile.AxWindowsMediaPlayer1.URL)
+    End Sub
+
+    <Fact>
+    Public Sub AVideoPlaysInThePlayer()
+        Dim video As String = MakeFile("clip.mp4")
+        Dim tile = OpenTile(1, New List(Of String) From {video})
+        Assert.False(tile.PictureBox1.Visible)
+        Assert.Equal(video, tile.AxWindowsMediaPlayer1.URL)
+        Assert.Equal(WMPLib.WMPPlayState.wmppsPlaying, tile.AxWindowsMediaPlayer1.playState)
+    End Sub
+
+    <Fact>
+    Public Sub APlaylistTilePlaysItsM3u()
+        Dim video As String = MakeFile("clip.mp4")
+        MakeFile("b.png")
+        Dim playlist As String = Path.Combine(folder, "list.m3u")
+        IO.File.WriteAllLines(playlist, {"#EXTM3U", "clip.mp4", "b.png"})
+        Dim tile = OpenTile(2, New List(Of String), playlist)
+        Assert.Equal(2, tile.AxWindowsMediaPlayer1.currentPlaylist.count)
+        Assert.Equal(video, tile.AxWindowsMediaPlayer1.currentMedia.sourceURL)
+        Assert.Equal(WMPLib.WMPPlayState.wmppsPlaying, tile.AxWindowsMediaPlayer1.playState)
+    End Sub
+
+    <Fact>
+    Public Sub AGridTileShowsAThumbnailForEachFile()
+        Dim files As New List(Of String) From {MakeFile("a.png"), MakeFile("b.png"), MakeFile("c.mp4")}
+        Dim tile = OpenTile(4, files)
+        Dim thumbnails As New List(Of String)
+        For Each row As DataGridViewRow In tile.NewGrid.Rows
+            For Each cell As DataGridViewCell In row.Cells
+                If TypeOf cell.Value Is Image AndAlso cell.ToolTipText <> "" Then thumbnails.Add(cell.ToolTipText)
+            Next
+        Next
+        Assert.Equal(files, thumbnails)
+    End Sub
+
+    <Fact>
+    Public Sub ZoomInAndOutScaleThePicture()
+        Dim tile = OpenTile(1, New List(Of String) From {MakeFile("a.png")})
+        Dim before As Size = tile.PictureBox1.Size
+        tile.zoominToolStripMenuItem14.PerformClick()
+        Assert.Equal(CInt(before.Width * 1.05), tile.PictureBox1.Width)
+        tile.zoomoutToolStripMenuItem14.PerformClick()
+        Assert.InRange(tile.PictureBox1.Width, before.Width - 1, before.Width + 1)
+    End Sub
+
+    <Fact>
+    Public Sub ChangeUiModeSwitchesTheTilesControls()
+        Dim tile = OpenTile(1, New List(Of String) From {MakeFile("clip.mp4")})
+        tile.uimode = 0
+        tile.changeuimodetoolstripmenuitem.PerformClick()
+        Assert.Equal(1, tile.uimode)
+        Assert.True(tile.Button2.Visible)
+        tile.changeuimodetoolstripmenuitem.PerformClick()
+        Assert.Equal(0, tile.uimode)
+        Assert.False(tile.Button2.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub FileTypeTestsFollowTheCurrentItem()
+        Dim tile = OpenTile(1, New List(Of String) From {MakeFile("song.mp3"), MakeFile("anim.gif")})
+        Assert.True(tile.giffiletype())
+        Assert.False(tile.audiofiletypes())
+        tile.NextVideoRight()
+        Assert.True(tile.audiofiletypes())
+        Assert.False(tile.giffiletype())
+    End Sub
+End Class
