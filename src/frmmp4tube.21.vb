@@ -11,7 +11,7 @@ Partial Public Class frmmp4tube
     ''' and bookmark bars get the randomcolorvar gradient wherever the mode items or frmcolors
     ''' cleared it. When colormode changes, each tile's background is laid again, by its cv.
     ''' </summary>
-    Private Sub colorcheck()
+    Public Sub colorcheck()
         If colormode = 2 Then
             If MenuStrip2.BackgroundImage Is Nothing AndAlso MenuStrip2.Width > 0 AndAlso MenuStrip2.Height > 0 Then
                 cyclecolors()

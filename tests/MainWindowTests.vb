@@ -1,0 +1,146 @@
+Imports Branotix
+
+''' <summary>
+''' The main window's jobs over its tiles, through frmmp4tube's default instance, which the
+''' tiles and frmcolors address as frmmp4tube.
+''' </summary>
+Public Class MainWindowTests
+    Implements IDisposable
+
+    Private ReadOnly main As frmmp4tube = Branotix.My.MyProject.Forms.frmmp4tube
+    Private ReadOnly tiles As New List(Of frmblank)
+    Private ReadOnly settings As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Branotix_startfolder.txt")
+
+    Private Function OpenTile(Optional cv As Integer = 0) As frmblank
+        Dim tile As New frmblank(1)
+        tile.MdiParent = main
+        tile.cv = cv
+        tiles.Add(tile)
+        tile.Show()
+        Return tile
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each tile In tiles
+            tile.Dispose()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Runs action on the first modal T once a modal call has shown it.
+    ''' </summary>
+    Private Shared Sub WhenShown(Of T As Form)(action As Action(Of T))
+        Dim poll As New Timer With {.Interval = 50}
+        AddHandler poll.Tick, Sub()
+                                  Dim dialog = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Modal)
+                                  If dialog IsNot Nothing AndAlso dialog.Visible Then
+                                      poll.Dispose()
+                                      action(dialog)
+                                  End If
+                              End Sub
+        poll.Start()
+    End Sub
+
+    <Fact>
+    Public Sub MixVolumesFromATileSetsEveryTile()
+        Dim a = OpenTile(), b = OpenTile()
+        a.AxWindowsMediaPlayer1.settings.volume = 20
+        b.AxWindowsMediaPlayer1.settings.volume = 30
+        b.volume = 30
+        a.mixvolumesToolStripMenuItem.PerformClick()
+        Assert.Equal(100, a.AxWindowsMediaPlayer1.settings.volume)
+        Assert.Equal(100, b.AxWindowsMediaPlayer1.settings.volume)
+        Assert.Equal(100, b.volume)
+    End Sub
+
+    <Fact>
+    Public Sub PlayRandomFramesFromATileStartsAndStopsEveryTile()
+        Dim a = OpenTile(), b = OpenTile()
+        a.PlayRandomFramesToolStripMenuItem.PerformClick()
+        Assert.True(a.Timer3.Enabled AndAlso b.Timer3.Enabled)
+        Assert.Equal(500, b.Timer3.Interval)
+        b.PlayRandomFramesToolStripMenuItem.PerformClick()
+        Assert.False(a.Timer3.Enabled OrElse b.Timer3.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub ColourModeGradientsAndTileBackgroundsFollowTheMode()
+        Dim coloured = OpenTile(1), black = OpenTile(0)
+        Dim colors As New frmcolors
+        colors.Show()
+        CType(GetType(frmcolors).GetProperty("btnGo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(colors), Button).PerformClick()
+        Assert.Equal(2, main.colormode)
+        main.colorcheck()
+        Assert.NotNull(main.MenuStrip2.BackgroundImage)
+        Assert.NotNull(coloured.Label1.BackgroundImage)
+        Assert.NotNull(coloured.BackgroundImage)
+        main.BrightModeToolStripMenuItem.PerformClick()
+        main.colorcheck()
+        Assert.Null(main.MenuStrip2.BackgroundImage)
+        Assert.Null(coloured.BackgroundImage)
+        Assert.Equal(Color.White.ToArgb(), coloured.BackColor.ToArgb())
+        Assert.Equal(Color.Black.ToArgb(), black.BackColor.ToArgb())
+    End Sub
+
+    <Fact>
+    Public Sub RegisteringStoresTheNameAndKeyAndStaysFreeware()
+        WhenShown(Of frmregistration)(Sub(dialog)
+                                          dialog.TextBox1.Text = "Alice"
+                                          dialog.TextBox2.Text = "KEY1"
+                                          dialog.Button2.PerformClick()
+                                      End Sub)
+        main.reregister()
+        Dim line As String = IO.File.ReadAllLines(settings)(0)
+        Assert.StartsWith("1:", line)
+        Assert.EndsWith("*Alice*KEY1", line)
+        main.retrieveuserregistration()
+        Assert.Equal("Alice", main.rd0)
+        Assert.Equal("KEY1", main.key0)
+        Assert.Equal(0, main.registered)
+    End Sub
+
+    <Fact>
+    Public Sub AnEmptyStoredKeyDoesNotRegister()
+        IO.File.WriteAllText(settings, "1:" & Path.GetTempPath() & ">*Bob*")
+        main.retrieveuserregistration()
+        Assert.Equal("Bob", main.rd0)
+        Assert.Equal("", main.key0)
+        Assert.Equal(0, main.registered)
+        Assert.NotEqual("PRO", main.pt1029384756)
+    End Sub
+
+    <Fact>
+    Public Sub AboutEndsWithTheSplashThatClosesOnAClick()
+        Dim splash As frmsplash = Nothing
+        WhenShown(Of Form)(Sub(message)
+                               message.Close()
+                               WhenShown(Of frmsplash)(Sub(shown)
+                                                           splash = shown
+                                                           shown.Label1.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(shown.Label1, {EventArgs.Empty})
+                                                       End Sub)
+                           End Sub)
+        main.about()
+        Assert.Equal("Branotix", splash.Label1.Text)
+        Assert.True(splash.IsDisposed OrElse Not splash.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub AGifCaptureWritesEveryFrame()
+        Dim file As String = Path.GetTempFileName()
+        Using capture As New gifFromScreen With {.FrameRate = 50, .CaptureSize = New Size(40, 30)}
+            capture.StartCapturing()
+            Dim until As Date = Date.Now.AddMilliseconds(500)
+            While Date.Now < until
+                Application.DoEvents()
+            End While
+            capture.StopCapturing()
+            Assert.True(capture.BufferCount >= 2)
+            capture.EncodeAnimatedGif(file)
+            Using gif As Image = Image.FromFile(file)
+                Assert.Equal(capture.BufferCount, gif.GetFrameCount(Imaging.FrameDimension.Time))
+                Assert.Equal(New Size(40, 30), gif.Size)
+            End Using
+        End Using
+        IO.File.Delete(file)
+    End Sub
+End Class
