@@ -138,12 +138,11 @@ Partial Public Class frmblank
     End Sub
 
     ''' <summary>
-    ''' Scales the picture about its centre.
+    ''' Timer1 lays PictureBox1 out over the tile on every tick, so the tile itself is scaled about
+    ''' its centre and the picture follows it.
     ''' </summary>
     Private Sub zoompicture(ratio As Double)
-        Dim bounds As Rectangle = PictureBox1.Bounds
-        PictureBox1.Dock = DockStyle.None
-        Dim newsize As New Size(CInt(bounds.Width * ratio), CInt(bounds.Height * ratio))
-        PictureBox1.Bounds = New Rectangle(bounds.X - (newsize.Width - bounds.Width) \ 2, bounds.Y - (newsize.Height - bounds.Height) \ 2, newsize.Width, newsize.Height)
+        Dim newsize As New Size(CInt(Width * ratio), CInt(Height * ratio))
+        Bounds = New Rectangle(Left - (newsize.Width - Width) \ 2, Top - (newsize.Height - Height) \ 2, newsize.Width, newsize.Height)
     End Sub
 End Class

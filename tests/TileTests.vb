@@ -92,11 +92,11 @@ Public Class TileTests
     <Fact>
     Public Sub ZoomInAndOutScaleThePicture()
         Dim tile = OpenTile(1, New List(Of String) From {MakeFile("a.png")})
-        Dim before As Size = tile.PictureBox1.Size
+        Dim before As Integer = tile.Width
         tile.zoominToolStripMenuItem14.PerformClick()
-        Assert.Equal(CInt(before.Width * 1.05), tile.PictureBox1.Width)
+        Assert.Equal(CInt(before * 1.05), tile.Width)
         tile.zoomoutToolStripMenuItem14.PerformClick()
-        Assert.InRange(tile.PictureBox1.Width, before.Width - 1, before.Width + 1)
+        Assert.InRange(tile.Width, before - 1, before + 1)
     End Sub
 
     <Fact>
