@@ -83,6 +83,17 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub ThePlaylistControlPanelSetsTheTilesPlaylistState()
+        Dim tile = OpenTile()
+        WhenShown(Of Form)(Sub(panel)
+                               panel.Controls.OfType(Of TextBox)().Single().Text = "2"
+                               CType(panel.AcceptButton, Button).PerformClick()
+                           End Sub)
+        tile.loadplaylist()
+        Assert.Equal(2, tile.playlistmode)
+    End Sub
+
+    <Fact>
     Public Sub RegisteringStoresTheNameAndKeyAndStaysFreeware()
         WhenShown(Of frmregistration)(Sub(dialog)
                                           dialog.TextBox1.Text = "Alice"
