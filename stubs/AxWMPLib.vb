@@ -1,7 +1,7 @@
 ' Stand-in for the Windows Media Player ActiveX control (AxWMPLib/WMPLib), which is not served here:
 ' a plain control that keeps the player's state (address, play state, playlist, settings),
 ' reads .m3u playlists, shows pictures and leaves a black area for video and audio. It is a
-' stand-in for the renderer: nothing is decoded and the position only moves when it is set.
+' stand-in for the renderer: nothing is decoded; the position moves with the clock while playing.
 
 Imports System.ComponentModel
 Imports WMPLib
@@ -113,8 +113,29 @@ Namespace WMPLib
             _player = player
         End Sub
 
-        ''' <summary>Position in seconds; it keeps what is set.</summary>
+        Private _position As Double
+        Private ReadOnly _clock As New Diagnostics.Stopwatch()
+
+        ''' <summary>Position in seconds. While playing it moves on at the play rate, up to the
+        ''' media's length where that is known.</summary>
         Public Property currentPosition As Double
+            Get
+                Dim duration As Double = If(_player.currentMedia Is Nothing, 0, _player.currentMedia.duration)
+                If duration <= 0 Then Return _position
+                Return Math.Min(_position + _clock.Elapsed.TotalSeconds * _player.settings.rate, duration)
+            End Get
+            Set(value As Double)
+                _position = value
+                If _clock.IsRunning Then _clock.Restart() Else _clock.Reset()
+            End Set
+        End Property
+
+        ''' <summary>Starts or stops the clock that moves the position.</summary>
+        Friend Sub Run(playing As Boolean)
+            _position = currentPosition
+            _clock.Reset()
+            If playing Then _clock.Start()
+        End Sub
 
         Public ReadOnly Property currentItem As WMPMedia
             Get
@@ -373,6 +394,7 @@ Namespace AxWMPLib
         Friend Sub SetPlayState(state As WMPPlayState)
             If state = _state Then Return
             _state = state
+            Ctlcontrols.Run(state = WMPPlayState.wmppsPlaying)
             RaiseEvent PlayStateChange(Me, New _WMPOCXEvents_PlayStateChangeEvent(state))
         End Sub
 
