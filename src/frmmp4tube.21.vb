@@ -13,21 +13,12 @@ Partial Public Class frmmp4tube
     ''' </summary>
     Public Sub colorcheck()
         If colormode = 2 Then
-            If MenuStrip2.BackgroundImage Is Nothing AndAlso MenuStrip2.Width > 0 AndAlso MenuStrip2.Height > 0 Then
-                cyclecolors()
-                MenuStrip2.BackgroundImage = Gradient2D(MenuStrip2.ClientRectangle)
-            End If
-            If ToolStrip2.BackgroundImage Is Nothing AndAlso ToolStrip2.Width > 0 AndAlso ToolStrip2.Height > 0 Then
-                ToolStrip2.BackgroundImage = Gradient2D(ToolStrip2.ClientRectangle)
-            End If
+            gradientbackground(MenuStrip2, True)
+            gradientbackground(ToolStrip2)
             For Each f As frmblank In Me.MdiChildren
                 If f.loading <> 5 Then
-                    If f.Label1.BackgroundImage Is Nothing AndAlso f.Label1.Width > 0 AndAlso f.Label1.Height > 0 Then
-                        f.Label1.BackgroundImage = Gradient2D(f.Label1.ClientRectangle)
-                    End If
-                    If f.bookmarks.BackgroundImage Is Nothing AndAlso f.bookmarks.Width > 0 AndAlso f.bookmarks.Height > 0 Then
-                        f.bookmarks.BackgroundImage = Gradient2D(f.bookmarks.ClientRectangle)
-                    End If
+                    gradientbackground(f.Label1)
+                    gradientbackground(f.bookmarks)
                 End If
             Next
         End If
@@ -40,6 +31,17 @@ Partial Public Class frmmp4tube
                     f.BlackBackground()
                 End If
             Next
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Draws the gradient on target when it has none and a size; ordercolors first puts the
+    ''' colours in order with cyclecolors.
+    ''' </summary>
+    Private Sub gradientbackground(target As Control, Optional ordercolors As Boolean = False)
+        If target.BackgroundImage Is Nothing AndAlso target.Width > 0 AndAlso target.Height > 0 Then
+            If ordercolors Then cyclecolors()
+            target.BackgroundImage = Gradient2D(target.ClientRectangle)
         End If
     End Sub
 End Class
