@@ -409,6 +409,7 @@ Partial Public Class frmblank
             webbrowser1control.SendToBack()
 
             webbrowser1control.Visible = False
+            wb2c.Visible = False
         End If
     End Sub
     Private Sub clearbrowser()

@@ -270,10 +270,10 @@ Partial Public Class frmblank
                     If e.KeyCode = Keys.Insert Then : Process.Start("explorer.exe", "/select," & filelocation) : End If
                     If e.KeyCode = Keys.F2 Then
                         Try
-                            ' The Substring keeps the leading backslash, so for C:\v\a.mp4 the
+                            ' The Substring keeps the leading separator, so for C:\v\a.mp4 the
                             ' target is the Desktop path plus "\" plus "\a.mp4". Any exception
                             ' from the copy shows the same message.
-                            My.Computer.FileSystem.CopyFile(filelocation, Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\" & filelocation.Substring(filelocation.LastIndexOf("\")))
+                            My.Computer.FileSystem.CopyFile(filelocation, Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\" & filelocation.Substring(filelocation.LastIndexOf(Path.DirectorySeparatorChar)))
                         Catch
                             MsgBox("The file already exists!", MsgBoxStyle.Exclamation, "")
                         End Try

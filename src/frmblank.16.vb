@@ -285,7 +285,7 @@ Partial Public Class frmblank
         Try
             ' CopyFile without overwrite throws when the destination exists. Every failure here,
             ' whatever the cause, shows the same message.
-            My.Computer.FileSystem.CopyFile(filelocation, Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\" & filelocation.Substring(filelocation.LastIndexOf("\")))
+            My.Computer.FileSystem.CopyFile(filelocation, Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\" & filelocation.Substring(filelocation.LastIndexOf(Path.DirectorySeparatorChar)))
         Catch
             MsgBox("The file already exists!", MsgBoxStyle.Exclamation, "")
         End Try

@@ -341,10 +341,10 @@ Partial Public Class frmblank
     End Sub
     Public Sub pdfinsertheadingsub()
         Try
-            If wb2c.CoreWebView2.Source.ToString().Contains(".pdf") OrElse _
-            wb2c.CoreWebView2.Source.ToString().Contains(".PDF") OrElse _
-            webbrowser1control.Url.ToString().Contains(".pdf") OrElse _
-            webbrowser1control.Url.ToString().Contains(".PDF") Then
+            If (webviewinstalled AndAlso (wb2c.CoreWebView2.Source.ToString().Contains(".pdf") OrElse _
+            wb2c.CoreWebView2.Source.ToString().Contains(".PDF"))) OrElse _
+            (Not webviewinstalled AndAlso (webbrowser1control.Url.ToString().Contains(".pdf") OrElse _
+            webbrowser1control.Url.ToString().Contains(".PDF"))) Then
                 Dim result1 As String = InputBox("Please enter the Title of the document:", " ", "")
                 Dim result2 As String = InputBox("Please enter the Author of the document:", " ", "")
                 ' In VB an empty string equals Nothing, so Cancel or a blank entry counts as not

@@ -1489,8 +1489,8 @@ Partial Class frmblank
                         End If
                     ElseIf PictureBox1.Visible = True Then
                         If var5 = 0 OrElse (Me.Width = Me.Height AndAlso PictureBox1.Image.Width <> PictureBox1.Image.Height) Then
-                            Me.Width = ((PictureBox1.Width - (((PictureBox1.Width - PictureBox1.Height * (PictureBox1.Image.Width / PictureBox1.Image.Height)) / 2) * 2 * 1))) ^ 2
-                            Me.Height = ((PictureBox1.Height - (((PictureBox1.Height - PictureBox1.Width * (1 / (PictureBox1.Image.Width / PictureBox1.Image.Height))) / 2) * 2 * 1))) ^ 2
+                            Me.Width = ((PictureBox1.Width - (((PictureBox1.Width - PictureBox1.Height * (PictureBox1.Image.Width / PictureBox1.Image.Height)) / 2) * 2 * 1)))
+                            Me.Height = ((PictureBox1.Height - (((PictureBox1.Height - PictureBox1.Width * (1 / (PictureBox1.Image.Width / PictureBox1.Image.Height))) / 2) * 2 * 1)))
                             refreshaspectratio()
                             var5 = 1
                         ElseIf var5 = 1 Then

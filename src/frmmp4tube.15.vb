@@ -194,10 +194,10 @@ Partial Public Class frmmp4tube
                 'the first element of the new pictureFileList will be the selected picturebox
                 f.PictureBox1.ImageLocation = OpenFileDialog1.FileName.ToString
                 'the folder of the new pictureFileList will also be the folder of the selected picturebox
-                f.pictureFolder = f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf("\"))
+                f.pictureFolder = f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf(Path.DirectorySeparatorChar))
 
                 For Each foundFile As String In My.Computer.FileSystem.GetFiles(
-                    f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf("\")),
+                    f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf(Path.DirectorySeparatorChar)),
                     Microsoft.VisualBasic.FileIO.SearchOption.SearchTopLevelOnly, filetypes)
                     ' Only the top level of the folder is read, and only names matched by
                     ' filetypes.
@@ -205,7 +205,7 @@ Partial Public Class frmmp4tube
                 Next
 
                 For Each foundFile2 As String In My.Computer.FileSystem.GetFiles(
-                    f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf("\")),
+                    f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf(Path.DirectorySeparatorChar)),
                     Microsoft.VisualBasic.FileIO.SearchOption.SearchTopLevelOnly, filetypes)
                     f.pictureFileList2.Add(foundFile2)
                 Next
@@ -257,16 +257,16 @@ Partial Public Class frmmp4tube
                     'the first element of the new pictureFileList will be the selected picturebox
                     f.PictureBox1.ImageLocation = OpenFileDialog1.FileName.ToString
                     'the folder of the new pictureFileList will also be the folder of the selected picturebox
-                    f.pictureFolder = f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf("\"))
+                    f.pictureFolder = f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf(Path.DirectorySeparatorChar))
 
                     For Each foundFile As String In My.Computer.FileSystem.GetFiles(
-                        f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf("\")),
+                        f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf(Path.DirectorySeparatorChar)),
                         Microsoft.VisualBasic.FileIO.SearchOption.SearchTopLevelOnly, filetypes)
                         f.pictureFileList.Add(foundFile)
                     Next
 
                     For Each foundFile2 As String In My.Computer.FileSystem.GetFiles(
-                        f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf("\")),
+                        f.PictureBox1.ImageLocation.Substring(0, f.PictureBox1.ImageLocation.LastIndexOf(Path.DirectorySeparatorChar)),
                         Microsoft.VisualBasic.FileIO.SearchOption.SearchTopLevelOnly, filetypes)
                         f.pictureFileList2.Add(foundFile2)
                     Next

@@ -275,18 +275,18 @@ Partial Public Class frmmp4tube
                     child.MdiParent = Me
                     child.windowcount = count
                     child.PictureBox1.ImageLocation = cmdLineArgs(1).ToString
-                    ' The folder is everything before the last backslash, so "C:\Pics\a.gif" gives
-                    ' "C:\Pics". A path without a backslash makes Substring throw, and the Catch
+                    ' The folder is everything before the last directory separator, so "C:\Pics\a.gif"
+                    ' gives "C:\Pics". A path without one makes Substring throw, and the Catch
                     ' reports it as an unsupported filetype.
-                    pictureFolder = cmdLineArgs(1).ToString.Substring(0, cmdLineArgs(1).ToString.LastIndexOf("\"))
-                    frmblank.pictureFolder = cmdLineArgs(1).ToString.Substring(0, cmdLineArgs(1).ToString.LastIndexOf("\"))
+                    pictureFolder = cmdLineArgs(1).ToString.Substring(0, cmdLineArgs(1).ToString.LastIndexOf(Path.DirectorySeparatorChar))
+                    frmblank.pictureFolder = cmdLineArgs(1).ToString.Substring(0, cmdLineArgs(1).ToString.LastIndexOf(Path.DirectorySeparatorChar))
 
                     ' The form and the child each keep their own list of the same folder. Only the
                     ' top level is scanned, filtered by filetypes.
-                    For Each sFile As String In My.Computer.FileSystem.GetFiles(cmdLineArgs(1).ToString.Substring(0, cmdLineArgs(1).ToString.LastIndexOf("\")), FileIO.SearchOption.SearchTopLevelOnly, filetypes)
+                    For Each sFile As String In My.Computer.FileSystem.GetFiles(cmdLineArgs(1).ToString.Substring(0, cmdLineArgs(1).ToString.LastIndexOf(Path.DirectorySeparatorChar)), FileIO.SearchOption.SearchTopLevelOnly, filetypes)
                         pictureFileList.Add(sFile)
                     Next
-                    For Each sfile As String In My.Computer.FileSystem.GetFiles(cmdLineArgs(1).ToString.Substring(0, cmdLineArgs(1).ToString.LastIndexOf("\")), FileIO.SearchOption.SearchTopLevelOnly, filetypes)
+                    For Each sfile As String In My.Computer.FileSystem.GetFiles(cmdLineArgs(1).ToString.Substring(0, cmdLineArgs(1).ToString.LastIndexOf(Path.DirectorySeparatorChar)), FileIO.SearchOption.SearchTopLevelOnly, filetypes)
                         child.pictureFileList.Add(sfile)
                     Next
 

@@ -29,7 +29,7 @@ Public Class MainWindowTests
     ''' <summary>
     ''' Runs action on the first modal T once a modal call has shown it.
     ''' </summary>
-    Private Shared Sub WhenShown(Of T As Form)(action As Action(Of T))
+    Friend Shared Sub WhenShown(Of T As Form)(action As Action(Of T))
         Dim poll As New Timer With {.Interval = 50}
         AddHandler poll.Tick, Sub()
                                   Dim dialog = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Modal)
