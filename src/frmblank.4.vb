@@ -23,6 +23,7 @@ Partial Public Class frmblank
             frmmp4tube.zoomaspectratio()
             Me.TabStop = False
             webbrowser1control.Visible = False
+            wb2c.Visible = False
             AxAcroPDF1.Visible = False
             ' Tabcontrol1 is added to the form here, so the loop below also hides it and brings it
             ' to the front.

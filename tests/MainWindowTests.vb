@@ -10,6 +10,7 @@ Public Class MainWindowTests
     Private ReadOnly main As frmmp4tube = Branotix.My.MyProject.Forms.frmmp4tube
     Private ReadOnly tiles As New List(Of frmblank)
     Private ReadOnly settings As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Branotix_startfolder.txt")
+    Private ReadOnly mdicount0 As Integer = main.mdicount, count0 As Integer = main.count
 
     Private Function OpenTile(Optional cv As Integer = 0) As frmblank
         Dim tile As New frmblank(1)
@@ -21,10 +22,35 @@ Public Class MainWindowTests
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each tile In tiles
+        For Each tile In tiles.Concat(main.MdiChildren.OfType(Of frmblank)()).ToList()
             tile.Dispose()
         Next
+        main.mdicount = mdicount0
+        main.count = count0
+        If main.Visible Then
+            main.Timer1.Enabled = False
+            main.Hide()
+        End If
     End Sub
+
+    ''' <summary>
+    ''' Shows the main window as the program starts: its Load reads the start folder from the
+    ''' settings file, makes the library of it and enables the window. Dispose hides it again.
+    ''' </summary>
+    Private Function ShowMain(ParamArray pictures As String()) As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "branotix-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        For Each name In pictures
+            Using bmp As New Bitmap(400, 300)
+                bmp.Save(Path.Combine(folder, name), Imaging.ImageFormat.Png)
+            End Using
+        Next
+        IO.File.WriteAllText(settings, "1:" & folder & ">**")
+        main.Show()
+        main.Enabled = True
+        main.pictureFileList = Directory.GetFiles(folder).ToList()
+        Return folder
+    End Function
 
     ''' <summary>
     ''' Runs action on the first modal T once a modal call has shown it.
@@ -39,6 +65,63 @@ Public Class MainWindowTests
                                   End If
                               End Sub
         poll.Start()
+    End Sub
+
+    <Fact>
+    Public Sub OpenFileFromATileShowsThePictureWithItsFolder()
+        Dim folder As String = ShowMain("blue.jpg", "red.png", "green.png")
+        Dim red As String = Path.Combine(folder, "red.png")
+        main.ToolStripMenuItem1a.PerformClick()
+        WhenShown(Of Form)(Sub(dialog)
+                               dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = red
+                               dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+                           End Sub)
+        DirectCast(main.MdiChildren.Single(), frmblank).OpenFileLToolStripMenuItem.PerformClick()
+        Application.DoEvents()
+        Dim opened = DirectCast(main.MdiChildren.Last(), frmblank)
+        Assert.Equal(2, main.MdiChildren.Length)
+        Assert.True(opened.Visible)
+        Assert.Equal(red, opened.PictureBox1.ImageLocation)
+        Assert.Equal(Directory.GetFiles(folder).OrderBy(Function(f) f, StringComparer.Ordinal), opened.pictureFileList)
+    End Sub
+
+    <Fact>
+    Public Sub FullAspectRatioKeepsEachPictureTileWholeInTheWindow()
+        ShowMain("a.png", "b.png")
+        main.ToolStripMenuItem1a.PerformClick()
+        main.ToolStripMenuItem1a.PerformClick()
+        main.FullAspectRatioToolStripMenuItem.PerformClick()
+        Dim until As Date = Date.Now.AddSeconds(3)
+        While Date.Now < until AndAlso main.MdiChildren.OfType(Of frmblank)().Any(Function(tile) tile.var5 < 2)
+            Application.DoEvents()
+        End While
+        Dim area As Rectangle = main.Controls.OfType(Of MdiClient)().Single().ClientRectangle
+        Try
+            For Each tile In main.MdiChildren
+                Assert.True(area.Contains(tile.Bounds), tile.Bounds.ToString())
+                Assert.InRange(tile.Width / tile.Height, 1.32, 1.35)
+            Next
+        Finally
+            main.ZoomAspectRatioToolStripMenuItem.PerformClick()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AddSequentialContentInsertsAFileAfterTheCurrentOne()
+        ShowMain("a.png", "b.png", "c.png")
+        main.ToolStripMenuItem1a.PerformClick()
+        Dim tile = DirectCast(main.MdiChildren.Single(), frmblank)
+        Dim before As Integer = tile.pictureFileList.Count, current As Integer = tile.selection
+        Dim licence = (main.pt1029384756, main.rd0, main.key0, main.registered, main.securityvar)
+        Try
+            main.pt1029384756 = "PRO" : main.rd0 = "x" : main.key0 = "y" : main.registered = 1 : main.securityvar = 1
+            tile.ToolStripMenuItem6.PerformClick()
+        Finally
+            main.pt1029384756 = licence.Item1 : main.rd0 = licence.Item2 : main.key0 = licence.Item3 : main.registered = licence.Item4 : main.securityvar = licence.Item5
+        End Try
+        Assert.Equal(before + 1, tile.pictureFileList.Count)
+        Assert.Equal(current + 1, tile.selection)
+        Assert.Equal(tile.pictureFileList(tile.selection), tile.PictureBox1.ImageLocation)
     End Sub
 
     <Fact>

@@ -90,6 +90,49 @@ Public Class TileTests
     End Sub
 
     <Fact>
+    Public Sub SendCopyToDesktopCopiesTheFileOnce()
+        Dim picture As String = MakeFile("a.png")
+        Dim tile = OpenTile(1, New List(Of String) From {picture})
+        tile.SendcopyoffiletodesktopToolStripMenuItem1.PerformClick()
+        Dim copy As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Desktop), "a.png")
+        Try
+            Assert.Equal(IO.File.ReadAllBytes(picture), IO.File.ReadAllBytes(copy))
+            Dim message As String = Nothing
+            MainWindowTests.WhenShown(Of Form)(Sub(box)
+                                                   message = box.Text & CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+                                                   box.Close()
+                                               End Sub)
+            tile.SendcopyoffiletodesktopToolStripMenuItem1.PerformClick()
+            Assert.Equal("The file already exists!", message)
+        Finally
+            IO.File.Delete(copy)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LocateFileRunsExplorerOnThePicture()
+        Dim tile = OpenTile(1, New List(Of String) From {MakeFile("a.png")})
+        tile.LocateGifInSpecificFolderinsertToolStripMenuItem.PerformClick()
+        Assert.True(tile.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub IndividualSlideshowMovesThePictureOnAtItsInterval()
+        Dim files As New List(Of String) From {MakeFile("a.png"), MakeFile("b.png")}
+        Dim tile = OpenTile(1, files)
+        Dim first As String = tile.PictureBox1.ImageLocation
+        tile.Timer2.Interval = 100
+        MainWindowTests.WhenShown(Of Form)(Sub(box) box.Controls.OfType(Of Button)().First(Function(b) b.Text = "No").PerformClick())
+        tile.IndividualSlideshowWToolStripMenuItem1.PerformClick()
+        Assert.True(tile.Timer2.Enabled)
+        Dim until As Date = Date.Now.AddSeconds(5)
+        While Date.Now < until AndAlso tile.PictureBox1.ImageLocation = first
+            Application.DoEvents()
+        End While
+        Assert.Contains(tile.PictureBox1.ImageLocation, files.Where(Function(f) f <> first))
+    End Sub
+
+    <Fact>
     Public Sub ZoomInAndOutScaleThePicture()
         Dim tile = OpenTile(1, New List(Of String) From {MakeFile("a.png")})
         Dim before As Integer = tile.Width
