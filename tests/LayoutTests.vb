@@ -38,7 +38,7 @@ Public Class LayoutTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each tile In tiles
-            tile.Dispose()
+            MainWindowTests.DisposeTile(tile)
         Next
         main.Enabled = enabled0
         main.pictureFileList = pictureFileList0
@@ -128,6 +128,7 @@ Public Class LayoutTests
             grid.Reverse()
             Assert.Equal(grid, places())
             Dim added = main.MdiChildren
+            tiles.AddRange(added.OfType(Of frmblank)())
             Press(Keys.E)
             Assert.Empty(main.MdiChildren)
             Assert.All(added, Sub(tile) Assert.True(tile.IsDisposed))

@@ -23,7 +23,7 @@ Public Class MainWindowTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each tile In tiles.Concat(main.MdiChildren.OfType(Of frmblank)()).ToList()
-            tile.Dispose()
+            DisposeTile(tile)
         Next
         main.mdicount = mdicount0
         main.count = count0
@@ -51,6 +51,17 @@ Public Class MainWindowTests
         main.pictureFileList = Directory.GetFiles(folder).ToList()
         Return folder
     End Function
+
+    ''' <summary>
+    ''' Disposes a tile with its timers: frmblank does not dispose its components, so the timers
+    ''' of a disposed tile would tick on, and a DoEvents of a later test would not return.
+    ''' </summary>
+    Friend Shared Sub DisposeTile(tile As frmblank)
+        For Each timer In {tile.Timer1, tile.Timer2, tile.Timer3, tile.Timer4, tile.Timer5, tile.Timer6}
+            timer.Dispose()
+        Next
+        tile.Dispose()
+    End Sub
 
     ''' <summary>
     ''' Runs action on the first modal T once a modal call has shown it.

@@ -30,7 +30,7 @@ Public Class StartAndFolderTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each child In main.MdiChildren
-            child.Dispose()
+            MainWindowTests.DisposeTile(child)
         Next
         main.pictureFileList = savedLibrary
         folderField.SetValue(main, savedFolder)

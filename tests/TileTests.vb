@@ -41,7 +41,7 @@ Public Class TileTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each tile In tiles
-            tile.Dispose()
+            MainWindowTests.DisposeTile(tile)
         Next
         Directory.Delete(folder, True)
     End Sub
