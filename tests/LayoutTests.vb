@@ -81,7 +81,7 @@ Public Class LayoutTests
                                   If box Is Nothing Then Return
                                   answered.Add(box)
                                   If answered.Count = buttons.Length Then poll.Dispose()
-                                  box.Controls.OfType(Of Button)().First(Function(b) b.Text = buttons(answered.Count - 1)).PerformClick()
+                                  MainWindowTests.Press(box, buttons(answered.Count - 1))
                               End Sub
         poll.Start()
     End Sub
@@ -149,11 +149,7 @@ Public Class LayoutTests
 
     <Fact>
     Public Sub TheOverlayShowsTheChosenPictureAndAClickClosesIt()
-        ' Mono's open dialog, answered with the picture's path in its file name box.
-        MainWindowTests.WhenShown(Of Form)(Sub(dialog)
-                                               dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = files(0)
-                                               dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
-                                           End Sub)
+        MainWindowTests.Choose({files(0)})
         main.OverlayImageToolStripMenuItem.PerformClick()
         Dim cover As Form = frmmp4tube.Cover
         Assert.True(cover.Visible)

@@ -78,15 +78,65 @@ Public Class MainWindowTests
         poll.Start()
     End Sub
 
+    ''' <summary>
+    ''' Presses the button of the given text on a modal form; Mono's message boxes give their
+    ''' buttons unusual DialogResults, so the text is what tells them apart.
+    ''' </summary>
+    Friend Shared Sub Press(box As Form, answer As String)
+        box.Controls.OfType(Of Button)().First(Function(b) b.Text = answer).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' The text of a message box; Mono's MessageBoxForm keeps it in msgbox_text.
+    ''' </summary>
+    Friend Shared Function MessageOf(box As Form) As String
+        Return CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+    End Function
+
+    ''' <summary>
+    ''' Answers the next InputBox with text: prompt gets its prompt first, andThen runs after.
+    ''' </summary>
+    Friend Shared Sub Answer(text As String, Optional prompt As Action(Of String) = Nothing, Optional andThen As Action = Nothing)
+        WhenShown(Of Form)(Sub(box)
+                               If prompt IsNot Nothing Then prompt(String.Join(vbLf, box.Controls.OfType(Of Label)().Select(Function(l) l.Text)))
+                               box.Controls.OfType(Of TextBox)().Single().Text = text
+                               CType(box.AcceptButton, Button).PerformClick()
+                               andThen?.Invoke()
+                           End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next file dialog (Mono's own form) with the files, then runs andThen.
+    ''' </summary>
+    Friend Shared Sub Choose(files As String(), Optional andThen As Action = Nothing)
+        WhenShown(Of Form)(Sub(dialog)
+                               Dim name = dialog.Controls.OfType(Of ComboBox)().Single(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
+                               name.Text = If(files.Length = 1, files(0), String.Join(" ", files.Select(Function(f) """" & f & """")))
+                               andThen?.Invoke()
+                               CType(dialog.AcceptButton, Button).PerformClick()
+                           End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Runs a PRO job with the licence state set on frmmp4tube, then restores it.
+    ''' </summary>
+    Friend Shared Sub AsPro(job As Action)
+        Dim main As frmmp4tube = Branotix.My.MyProject.Forms.frmmp4tube
+        Dim saved = (main.pt1029384756, main.rd0, main.key0, main.registered, main.securityvar)
+        Try
+            main.pt1029384756 = "PRO" : main.rd0 = "x" : main.key0 = "y" : main.registered = 1 : main.securityvar = 1
+            job()
+        Finally
+            main.pt1029384756 = saved.Item1 : main.rd0 = saved.Item2 : main.key0 = saved.Item3 : main.registered = saved.Item4 : main.securityvar = saved.Item5
+        End Try
+    End Sub
+
     <Fact>
     Public Sub OpenFileFromATileShowsThePictureWithItsFolder()
         Dim folder As String = ShowMain("blue.jpg", "red.png", "green.png")
         Dim red As String = Path.Combine(folder, "red.png")
         main.ToolStripMenuItem1a.PerformClick()
-        WhenShown(Of Form)(Sub(dialog)
-                               dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = red
-                               dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
-                           End Sub)
+        Choose({red})
         DirectCast(main.MdiChildren.Single(), frmblank).OpenFileLToolStripMenuItem.PerformClick()
         Application.DoEvents()
         Dim opened = DirectCast(main.MdiChildren.Last(), frmblank)
@@ -123,13 +173,7 @@ Public Class MainWindowTests
         main.ToolStripMenuItem1a.PerformClick()
         Dim tile = DirectCast(main.MdiChildren.Single(), frmblank)
         Dim before As Integer = tile.pictureFileList.Count, current As Integer = tile.selection
-        Dim licence = (main.pt1029384756, main.rd0, main.key0, main.registered, main.securityvar)
-        Try
-            main.pt1029384756 = "PRO" : main.rd0 = "x" : main.key0 = "y" : main.registered = 1 : main.securityvar = 1
-            tile.ToolStripMenuItem6.PerformClick()
-        Finally
-            main.pt1029384756 = licence.Item1 : main.rd0 = licence.Item2 : main.key0 = licence.Item3 : main.registered = licence.Item4 : main.securityvar = licence.Item5
-        End Try
+        AsPro(Sub() tile.ToolStripMenuItem6.PerformClick())
         Assert.Equal(before + 1, tile.pictureFileList.Count)
         Assert.Equal(current + 1, tile.selection)
         Assert.Equal(tile.pictureFileList(tile.selection), tile.PictureBox1.ImageLocation)
@@ -179,10 +223,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub ThePlaylistControlPanelSetsTheTilesPlaylistState()
         Dim tile = OpenTile()
-        WhenShown(Of Form)(Sub(panel)
-                               panel.Controls.OfType(Of TextBox)().Single().Text = "2"
-                               CType(panel.AcceptButton, Button).PerformClick()
-                           End Sub)
+        Answer("2")
         tile.loadplaylist()
         Assert.Equal(2, tile.playlistmode)
     End Sub

@@ -75,22 +75,11 @@ Public Class StartAndFolderTests
                                                dialog.SelectedPath = folder
                                                CType(browser.AcceptButton, Button).PerformClick()
                                                MainWindowTests.WhenShown(Of Form)(Sub(question)
-                                                                                      Press(question, answer)
+                                                                                      MainWindowTests.Press(question, answer)
                                                                                       andThen?.Invoke()
                                                                                   End Sub)
                                            End Sub)
     End Sub
-
-    Private Shared Sub Press(box As Form, answer As String)
-        box.Controls.OfType(Of Button)().First(Function(b) b.Text = answer).PerformClick()
-    End Sub
-
-    ''' <summary>
-    ''' The text of a message box; Mono's MessageBoxForm keeps it in msgbox_text.
-    ''' </summary>
-    Private Shared Function MessageOf(box As Form) As String
-        Return CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
-    End Function
 
     ''' <summary>
     ''' Load runs once per window, so each start is a new main window; the shared default
@@ -133,8 +122,8 @@ Public Class StartAndFolderTests
         Next
         Dim prompt As String = Nothing
         MainWindowTests.WhenShown(Of Form)(Sub(box)
-                                               prompt = MessageOf(box)
-                                               Press(box, "No")
+                                               prompt = MainWindowTests.MessageOf(box)
+                                               MainWindowTests.Press(box, "No")
                                            End Sub)
         main.ToolStripMenuItem1a.PerformClick()
         Assert.StartsWith("This is the unregistered version of Branotix.", prompt)
@@ -158,12 +147,8 @@ Public Class StartAndFolderTests
     Public Sub MultipleFoldersFeedNewTilesAndANonNumberIsRefused()
         Dim first As String = MakeFolder("one", "a.png"), second As String = MakeFolder("two", "b.mp4")
         MakeFolder(Path.Combine("two", "sub"), "c.png")
-        MainWindowTests.WhenShown(Of Form)(Sub(box)
-                                               box.Controls.OfType(Of TextBox)().Single().Text = "2"
-                                               CType(box.AcceptButton, Button).PerformClick()
-                                               ChooseFolder(main.FolderBrowserDialog3, first, "Yes",
-                                                            Sub() ChooseFolder(main.FolderBrowserDialog3, second, "No"))
-                                           End Sub)
+        MainWindowTests.Answer("2", andThen:=Sub() ChooseFolder(main.FolderBrowserDialog3, first, "Yes",
+                                                                Sub() ChooseFolder(main.FolderBrowserDialog3, second, "No")))
         main.ViewMultipleFoldersToolStripMenuItem1.PerformClick()
         main.ToolStripMenuItem1a.PerformClick()
         Dim expected = {Path.Combine(first, "a.png"), Path.Combine(second, "b.mp4")}
@@ -171,14 +156,10 @@ Public Class StartAndFolderTests
         Assert.Equal(expected, DirectCast(main.MdiChildren.Single(), frmblank).pictureFileList)
 
         Dim message As String = Nothing
-        MainWindowTests.WhenShown(Of Form)(Sub(box)
-                                               box.Controls.OfType(Of TextBox)().Single().Text = "two"
-                                               CType(box.AcceptButton, Button).PerformClick()
-                                               MainWindowTests.WhenShown(Of Form)(Sub(shown)
-                                                                                      message = MessageOf(shown)
-                                                                                      shown.Close()
-                                                                                  End Sub)
-                                           End Sub)
+        MainWindowTests.Answer("two", andThen:=Sub() MainWindowTests.WhenShown(Of Form)(Sub(shown)
+                                                                                            message = MainWindowTests.MessageOf(shown)
+                                                                                            shown.Close()
+                                                                                        End Sub))
         main.ViewMultipleFoldersToolStripMenuItem1.PerformClick()
         Assert.Equal("Please only enter valid numerical values.", message)
         Assert.Equal(expected, Sorted(main.pictureFileList))

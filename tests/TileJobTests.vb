@@ -8,7 +8,6 @@ Imports Branotix
 Public Class TileJobTests
     Implements IDisposable
 
-    Private ReadOnly main As frmmp4tube = Branotix.My.MyProject.Forms.frmmp4tube
     Private ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "branotix-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly tiles As New List(Of frmblank)
 
@@ -53,43 +52,20 @@ Public Class TileJobTests
     End Function
 
     ''' <summary>
-    ''' Answers the next InputBox with text.
-    ''' </summary>
-    Private Shared Sub Answer(text As String, Optional prompt As Action(Of String) = Nothing)
-        MainWindowTests.WhenShown(Of Form)(Sub(box)
-                                               If prompt IsNot Nothing Then prompt(String.Join(vbLf, box.Controls.OfType(Of Label)().Select(Function(l) l.Text)))
-                                               box.Controls.OfType(Of TextBox)().Single().Text = text
-                                               CType(box.AcceptButton, Button).PerformClick()
-                                           End Sub)
-    End Sub
-
-    ''' <summary>
-    ''' Answers the next file dialog (Mono's own form) with the files, then runs andThen.
-    ''' </summary>
-    Private Shared Sub Choose(files As String(), Optional andThen As Action = Nothing)
-        MainWindowTests.WhenShown(Of Form)(Sub(dialog)
-                                               Dim name = dialog.Controls.OfType(Of ComboBox)().Single(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
-                                               name.Text = If(files.Length = 1, files(0), String.Join(" ", files.Select(Function(f) """" & f & """")))
-                                               andThen?.Invoke()
-                                               CType(dialog.AcceptButton, Button).PerformClick()
-                                           End Sub)
-    End Sub
-
-    ''' <summary>
     ''' Runs a PRO job with the licence state set on frmmp4tube and the tile, then restores it;
     ''' a mouse move over the tabs lets the tile enable its PRO items, as it does for the user.
     ''' </summary>
-    Private Sub AsPro(tile As frmblank, job As Action)
-        Dim saved = (main.pt1029384756, main.rd0, main.key0, main.registered, main.securityvar, tile.pt1029384756, tile.rd0)
-        Try
-            main.pt1029384756 = "PRO" : main.rd0 = "x" : main.key0 = "y" : main.registered = 1 : main.securityvar = 1
-            tile.pt1029384756 = "PRO" : tile.rd0 = "x"
-            GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tile.Tabcontrol1, {New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0)})
-            job()
-        Finally
-            main.pt1029384756 = saved.Item1 : main.rd0 = saved.Item2 : main.key0 = saved.Item3 : main.registered = saved.Item4 : main.securityvar = saved.Item5
-            tile.pt1029384756 = saved.Item6 : tile.rd0 = saved.Item7
-        End Try
+    Private Shared Sub AsPro(tile As frmblank, job As Action)
+        Dim saved = (tile.pt1029384756, tile.rd0)
+        MainWindowTests.AsPro(Sub()
+                                  Try
+                                      tile.pt1029384756 = "PRO" : tile.rd0 = "x"
+                                      GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tile.Tabcontrol1, {New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0)})
+                                      job()
+                                  Finally
+                                      tile.pt1029384756 = saved.Item1 : tile.rd0 = saved.Item2
+                                  End Try
+                              End Sub)
     End Sub
 
     <Fact>
@@ -104,10 +80,10 @@ Public Class TileJobTests
         Assert.Equal(a, tile.PictureBox1.ImageLocation)
         tile.PreviousImageLeftToolStripMenuItem.PerformClick()
         Assert.Equal(c, tile.PictureBox1.ImageLocation)
-        Answer("2")
+        MainWindowTests.Answer("2")
         tile.jumptotrackToolStripMenuItem6.PerformClick()
         Assert.Equal(b, tile.PictureBox1.ImageLocation)
-        Answer("9")
+        MainWindowTests.Answer("9")
         tile.jumptotrackToolStripMenuItem6.PerformClick()
         Assert.Equal(a, tile.PictureBox1.ImageLocation)
     End Sub
@@ -147,7 +123,7 @@ Public Class TileJobTests
         End Using
         Dim tile = OpenTile(7)
         AsPro(tile, Sub()
-                        Choose({pdf})
+                        MainWindowTests.Choose({pdf})
                         tile.LoadPdfFileToolStripMenuItem.PerformClick()
                     End Sub)
         Assert.Equal(2, tile.Tabcontrol1.TabCount)
@@ -156,7 +132,7 @@ Public Class TileJobTests
         Assert.Equal(3, tile.AxAcroPDF1.PageCount)
         Assert.Equal(1, tile.AxAcroPDF1.CurrentPage)
         Dim prompt As String = ""
-        Answer("3", Sub(text) prompt = text)
+        MainWindowTests.Answer("3", Sub(text) prompt = text)
         tile.GoToPageToolStripMenuItem.PerformClick()
         Assert.Contains("Total Pages: 3", prompt)
         Assert.Equal(3, tile.AxAcroPDF1.CurrentPage)
@@ -169,7 +145,7 @@ Public Class TileJobTests
         Dim earlier = Directory.GetFiles(desktop, "gallery_*.html")
         Dim tile = OpenTile(7)
         AsPro(tile, Sub()
-                        Choose(files, Sub() Answer("2"))
+                        MainWindowTests.Choose(files, Sub() MainWindowTests.Answer("2"))
                         tile.loadasetoffilesToolStripMenuItem14.PerformClick()
                     End Sub)
         Dim page As String = Directory.GetFiles(desktop, "gallery_*.html").Except(earlier).Single()

@@ -99,7 +99,7 @@ Public Class TileTests
             Assert.Equal(IO.File.ReadAllBytes(picture), IO.File.ReadAllBytes(copy))
             Dim message As String = Nothing
             MainWindowTests.WhenShown(Of Form)(Sub(box)
-                                                   message = box.Text & CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+                                                   message = MainWindowTests.MessageOf(box)
                                                    box.Close()
                                                End Sub)
             tile.SendcopyoffiletodesktopToolStripMenuItem1.PerformClick()
@@ -122,7 +122,7 @@ Public Class TileTests
         Dim tile = OpenTile(1, files)
         Dim first As String = tile.PictureBox1.ImageLocation
         tile.Timer2.Interval = 100
-        MainWindowTests.WhenShown(Of Form)(Sub(box) box.Controls.OfType(Of Button)().First(Function(b) b.Text = "No").PerformClick())
+        MainWindowTests.WhenShown(Of Form)(Sub(box) MainWindowTests.Press(box, "No"))
         tile.IndividualSlideshowWToolStripMenuItem1.PerformClick()
         Assert.True(tile.Timer2.Enabled)
         Dim until As Date = Date.Now.AddSeconds(5)
