@@ -49,7 +49,9 @@ Public Class CustomTabControl
             ' The rectangle which needs to be refreshed.
             Dim r As Rectangle = pevent.ClipRectangle
             ' Clear this area
-            Graphics.FromImage(Me.buffer).Clear(SystemColors.Control)
+            Using g As Graphics = Graphics.FromImage(Me.buffer)
+                g.Clear(SystemColors.Control)
+            End Using
 
             If r.Width > 0 AndAlso r.Height > 0 Then
                 ' print image from the DC of the tabcontroll
@@ -76,7 +78,9 @@ Public Class CustomTabControl
     Protected Overrides Sub OnResize(e As EventArgs)
         Try
             MyBase.OnResize(e)
+            Dim oldBuffer As Bitmap = Me.buffer
             Me.buffer = New Bitmap(Me.Width, Me.Height)
+            If oldBuffer IsNot Nothing Then oldBuffer.Dispose()
         Catch
 
 
