@@ -26,11 +26,11 @@ Partial Public Class frmblank
 
         For Each pic As String In pictureFileList
 
-            ' FileInfo.Length throws for a path that no longer exists, so one missing file makes
-            ' the whole sort throw.
+            ' FileInfo.Length throws for a path that no longer exists, so such a path is left
+            ' out of the sort.
             Dim f = New FileInfo(pic)
 
-            files.Add(f)
+            If f.Exists Then files.Add(f)
         Next
 
         ' The list is ordered by file size in bytes, smallest first; for sizes 300, 100 and 200
@@ -40,6 +40,9 @@ Partial Public Class frmblank
 
         Return pics2
 
+    End Function
+    Private Shared Function galleryurl(value As String) As String
+        Return value.Replace("%", "%25").Replace("#", "%23").Replace("&", "&amp;").Replace("""", "&quot;")
     End Function
     Private Sub loadasetoffilessub()
 
@@ -69,21 +72,20 @@ Partial Public Class frmblank
                             ' properties; zero gaps and a zero line height make the tiles touch.
                             Dim BodyMode = "<!DOCTYPE html><HTML><HEAD><STYLE>IMG {WIDTH: 100%; HEIGHT: AUTO;} VIDEO {WIDTH: 100%; HEIGHT: AUTO;} #GRID {LINE-HEIGHT: 0; -WEBKIT-COLUMN-COUNT: " & stringvar6 & "; -WEBKIT-COLUMN-GAP: 0PX; -MOZ-COLUMN-COUNT: " & stringvar6 & "; -MOZ-COLUMN-GAP: 0PX; COLUMN-COUNT: " & stringvar6 & "; COLUMN-GAP: 0PX;}</STYLE></HEAD><BODY BGCOLOR=""#000000""><SECTION ID=""GRID"">"
                             For Each Item As String In mycoll
-                                ' The extension test is a case-sensitive Contains, so ".MP4" falls
-                                ' through to the image branch and any name holding ".mp4" anywhere
-                                ' counts as video.
-                                If Item.Contains(".mp4") = True OrElse Item.Contains(".m4v") = True Then
-                                    BodyMode += "<A HREF=""" & Item.ToString & """><video name=""media" & intvar3 & """><source src=""" & Item.ToString & """></video></A>"
+                                ' The extension test is a Contains on the lowercased name, so any
+                                ' name holding ".mp4" anywhere counts as video.
+                                If Item.ToLowerInvariant().Contains(".mp4") = True OrElse Item.ToLowerInvariant().Contains(".m4v") = True Then
+                                    BodyMode += "<A HREF=""" & galleryurl(Item) & """><video name=""media" & intvar3 & """><source src=""" & galleryurl(Item) & """></video></A>"
                                     ' intvar3 numbers only the video and audio elements, so images
                                     ' do not use up media names.
                                     intvar3 += 1
-                                ElseIf Item.Contains(".mp3") = True OrElse Item.Contains(".wav") = True OrElse Item.Contains(".m4a") = True Then
+                                ElseIf Item.ToLowerInvariant().Contains(".mp3") = True OrElse Item.ToLowerInvariant().Contains(".wav") = True OrElse Item.ToLowerInvariant().Contains(".m4a") = True Then
                                     ' Audio files also use a video element, here with controls, so
                                     ' they can be played inside the page.
-                                    BodyMode += "<A HREF=""" & Item.ToString & """><video controls name=""media" & intvar3 & """><source src=""" & Item.ToString & """></video></A>"
+                                    BodyMode += "<A HREF=""" & galleryurl(Item) & """><video controls name=""media" & intvar3 & """><source src=""" & galleryurl(Item) & """></video></A>"
                                     intvar3 += 1
                                 Else
-                                    BodyMode += "<A HREF=""" & Item.ToString & """><IMG SRC=""" & Item.ToString & """></IMG></A>"
+                                    BodyMode += "<A HREF=""" & galleryurl(Item) & """><IMG SRC=""" & galleryurl(Item) & """></IMG></A>"
                                 End If
                             Next
 
@@ -93,8 +95,8 @@ Partial Public Class frmblank
                             ' second get the same name, and the second overwrites the first.
                             Dim filenamevar = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\gallery_" & Now.ToString.Replace("/", ".").Replace(":", ".") & ".html"
                             Dim writer378 As System.IO.StreamWriter
-                            ' Encoding.Default is the system ANSI code page, not UTF-8.
-                            Dim enc As System.Text.Encoding = System.Text.Encoding.Default
+                            ' Encoding.UTF8 writes a byte order mark, so the browser reads the page as UTF-8.
+                            Dim enc As System.Text.Encoding = System.Text.Encoding.UTF8
                             writer378 = My.Computer.FileSystem.OpenTextFileWriter(filenamevar, False, enc)
                             ' The writer is closed before navigating so the page is complete on
                             ' disk when the browser loads it.
