@@ -16,7 +16,8 @@ Partial Public Class frmblank
     ''' </summary>
     Public Sub navigatebrowser(source As String)
         If webviewinstalled Then
-            If Not source.Contains("http://") AndAlso Not source.Contains("https://") AndAlso source.IndexOf(":") <> 4 AndAlso source.IndexOf(":") <> 1 Then
+            If source = Nothing Then
+            ElseIf Not source.Contains("http://") AndAlso Not source.Contains("https://") AndAlso source.IndexOf(":") <> 4 AndAlso source.IndexOf(":") <> 1 Then
                 source = "https://" & source
             ElseIf Not source.Contains("http://") AndAlso Not source.Contains("https://") Then
                 If source.IndexOf(":") = 4 OrElse source.IndexOf(":") = 1 Then
@@ -421,7 +422,7 @@ Partial Public Class frmblank
                                 MsgBox("The selected folder contains too many subdirectories! Please choose a different folder.", vbExclamation, "")
                                 ec = 1
                             End Try
-                            If pictureFileList2.Count = 0 Then
+                            If ec = 0 AndAlso My.Computer.FileSystem.GetFiles(pictureFolder2, FileIO.SearchOption.SearchAllSubDirectories, filetypes0).Count = 0 Then
                                 ec = 1
                             End If
                             ' The second pass stores the files. The exits below happen only while
