@@ -386,7 +386,7 @@ Partial Public Class frmblank
                                             ec = 1
                                         End Try
 
-                                        If pictureFileList2.Count = 0 Then
+                                        If ec = 0 AndAlso My.Computer.FileSystem.GetFiles(pictureFolder2, FileIO.SearchOption.SearchAllSubDirectories, filetypes0).Count = 0 Then
                                             ec = 1
                                         End If
 
