@@ -346,6 +346,10 @@ Partial Public Class frmblank
                                     playlistfilepath = ""
                                     loadsettings()
                                 Else
+                                    For i = 0 To AxWindowsMediaPlayer1.currentPlaylist.count - 1
+                                        pictureFileList.Add(AxWindowsMediaPlayer1.currentPlaylist.Item(i).sourceURL)
+                                    Next
+                                    selection = playlistitemnumber - 1
                                     Dim tmpval = selection
                                     pictureFileList.Insert(tmpval + 1, pictureFileList.Item(selection))
                                     selection = tmpval + 1
@@ -447,9 +451,7 @@ Partial Public Class frmblank
                                         loadsettings()
                                     End If
                                 ElseIf pictureFileList.Count <> 0 Then
-                                    pictureFileList.Clear()
                                     If selection <= pictureFileList.Count - 1 AndAlso selection > 0 Then
-                                        pictureFileList.Clear()
                                         Dim tmpval As Integer = selection
                                         pictureFileList.Insert(selection - 1, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(selection + 1)
@@ -458,7 +460,6 @@ Partial Public Class frmblank
                                         selection = tmpval - 1
                                         loadsettings()
                                     Else
-                                        pictureFileList.Clear()
                                         Dim tmpval As Integer = selection
                                         pictureFileList.Insert(pictureFileList.Count, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(selection)
@@ -471,8 +472,8 @@ Partial Public Class frmblank
                                     For i = 0 To AxWindowsMediaPlayer1.currentPlaylist.count - 1
                                         pictureFileList.Add(AxWindowsMediaPlayer1.currentPlaylist.Item(i).sourceURL)
                                     Next
+                                    selection = playlistitemnumber - 1
                                     If selection <= pictureFileList.Count - 1 AndAlso selection > 0 Then
-                                        pictureFileList.Clear()
                                         Dim tmpval As Integer = selection
                                         pictureFileList.Insert(selection - 1, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(selection + 1)
@@ -481,7 +482,6 @@ Partial Public Class frmblank
                                         selection = tmpval - 1
                                         loadsettings()
                                     Else
-                                        pictureFileList.Clear()
                                         Dim tmpval As Integer = selection
                                         pictureFileList.Insert(pictureFileList.Count, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(selection)
@@ -535,7 +535,6 @@ Partial Public Class frmblank
                                     End If
                                 ElseIf pictureFileList.Count <> 0 Then
                                     If selection < pictureFileList.Count - 1 AndAlso selection >= 0 Then
-                                        pictureFileList.Clear()
                                         Dim tmpval As Integer = selection
                                         pictureFileList.Insert(selection + 2, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(selection)
@@ -545,7 +544,6 @@ Partial Public Class frmblank
                                         loadsettings()
                                     Else
                                         Dim tmpval As Integer = selection
-                                        pictureFileList.Clear()
                                         pictureFileList.Insert(0, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(pictureFileList.Count - 1)
                                         totalfilecount = pictureFileList.Count.ToString
@@ -557,8 +555,8 @@ Partial Public Class frmblank
                                     For i = 0 To AxWindowsMediaPlayer1.currentPlaylist.count - 1
                                         pictureFileList.Add(AxWindowsMediaPlayer1.currentPlaylist.Item(i).sourceURL)
                                     Next
+                                    selection = playlistitemnumber - 1
                                     If selection < pictureFileList.Count - 1 AndAlso selection >= 0 Then
-                                        pictureFileList.Clear()
                                         Dim tmpval As Integer = selection
                                         pictureFileList.Insert(selection + 2, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(selection)
@@ -568,7 +566,6 @@ Partial Public Class frmblank
                                         loadsettings()
                                     Else
                                         Dim tmpval As Integer = selection
-                                        pictureFileList.Clear()
                                         pictureFileList.Insert(0, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(pictureFileList.Count - 1)
                                         totalfilecount = pictureFileList.Count.ToString
