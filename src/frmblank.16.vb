@@ -46,9 +46,9 @@ Partial Public Class frmblank
                                         For i = 0 To AxWindowsMediaPlayer1.currentPlaylist.count - 1
                                             pictureFileList.Add(AxWindowsMediaPlayer1.currentPlaylist(i).sourceURL)
                                         Next
-                                        pictureFileList.Insert(selection + 1, OpenFileDialog1.FileName.ToString)
+                                        pictureFileList.Insert(playlistitemnumber, OpenFileDialog1.FileName.ToString)
                                         totalfilecount = pictureFileList.Count.ToString
-                                        selection += 1
+                                        selection = playlistitemnumber
                                         ' Clearing the path leaves playlist mode, so later adds
                                         ' and removes use pictureFileList directly.
                                         playlistfilepath = ""
@@ -64,9 +64,9 @@ Partial Public Class frmblank
                                         For i = 0 To AxWindowsMediaPlayer1.currentPlaylist.count - 1
                                             pictureFileList.Add(AxWindowsMediaPlayer1.currentPlaylist(i).sourceURL)
                                         Next
-                                        pictureFileList.Insert(selection + 1, OpenFileDialog1.FileName.ToString)
+                                        pictureFileList.Insert(playlistitemnumber, OpenFileDialog1.FileName.ToString)
                                         totalfilecount = pictureFileList.Count.ToString
-                                        selection += 1
+                                        selection = playlistitemnumber
                                         playlistfilepath = ""
                                         loadsettings()
                                     End If
@@ -106,11 +106,11 @@ Partial Public Class frmblank
                                     Else
                                         selection -= 1
                                     End If
-                                    ' loadsettings runs while the list still holds the item being
-                                    ' removed, so selection still indexes the pre-removal list.
-                                    loadsettings()
+                                    ' loadsettings runs after the item is removed, so selection
+                                    ' indexes the shortened list.
                                     pictureFileList.RemoveAt(currentselection1)
                                     totalfilecount = pictureFileList.Count.ToString
+                                    loadsettings()
                                 End If
                             Else
                                 If pictureFileList.Count <> 0 Then
@@ -124,15 +124,15 @@ Partial Public Class frmblank
                                         If playlistitemnumber = 1 Then
                                             selection = AxWindowsMediaPlayer1.currentPlaylist.count - 2
                                         Else
-                                            selection -= 1
+                                            selection = playlistitemnumber - 2
                                         End If
                                         ' After the list is copied out of the player, playlist
                                         ' mode is left, so the next edit goes through the plain
                                         ' list branch.
                                         playlistfilepath = ""
-                                        loadsettings()
                                         pictureFileList.RemoveAt(currentselection1)
                                         totalfilecount = pictureFileList.Count.ToString
+                                        loadsettings()
                                     End If
 
                                 Else
@@ -145,12 +145,12 @@ Partial Public Class frmblank
                                         If playlistitemnumber = 1 Then
                                             selection = AxWindowsMediaPlayer1.currentPlaylist.count - 2
                                         Else
-                                            selection -= 1
+                                            selection = playlistitemnumber - 2
                                         End If
                                         playlistfilepath = ""
-                                        loadsettings()
                                         pictureFileList.RemoveAt(currentselection1)
                                         totalfilecount = pictureFileList.Count.ToString
+                                        loadsettings()
                                     End If
                                 End If
                             End If
