@@ -156,11 +156,11 @@ Partial Public Class frmblank
                             End If
                         Next
                     Else
-                        ' IndexOf returns the first match, so a duplicate path makes selectedfile
-                        ' point at its earliest copy rather than at selection. For example, with
-                        ' [a, b, a] and selection 2, selectedfile is 0 and playlistitemnumber is
-                        ' 1. selection2 is -1 when the path is not in pictureFileList2.
-                        selectedfile = pictureFileList.IndexOf(pictureFileList(selection))
+                        ' selectedfile is the selected position itself, so a duplicate path keeps
+                        ' pointing at the chosen copy. For example, with [a, b, a] and
+                        ' selection 2, selectedfile is 2 and playlistitemnumber is 3.
+                        ' selection2 is -1 when the path is not in pictureFileList2.
+                        selectedfile = selection
                         selection2 = pictureFileList2.IndexOf(pictureFileList(selection))
                         ' The count is turned into a string and assigned back to an Int32, so the
                         ' value stored equals pictureFileList.Count.
@@ -203,7 +203,7 @@ Partial Public Class frmblank
                         Next
                     Else
                         AxWindowsMediaPlayer1.Enabled = True
-                        selectedfile = pictureFileList.IndexOf(pictureFileList(selection))
+                        selectedfile = selection
                         selection2 = pictureFileList2.IndexOf(pictureFileList(selection))
                         Me.totalfilecount = pictureFileList.Count.ToString()
                         filelocation = pictureFileList.Item(selection).ToString()
@@ -227,7 +227,7 @@ Partial Public Class frmblank
                             End If
                         Next
                     Else
-                        selectedfile = pictureFileList.IndexOf(pictureFileList(selection))
+                        selectedfile = selection
                         selection2 = pictureFileList2.IndexOf(pictureFileList(selection))
                         Me.totalfilecount = pictureFileList.Count.ToString()
                         filelocation = pictureFileList.Item(selection).ToString()
@@ -263,7 +263,7 @@ Partial Public Class frmblank
                         Next
                     Else
                         AxWindowsMediaPlayer1.Enabled = True
-                        selectedfile = pictureFileList.IndexOf(pictureFileList(selection))
+                        selectedfile = selection
                         selection2 = pictureFileList2.IndexOf(pictureFileList(selection))
                         Me.totalfilecount = CInt(pictureFileList.Count.ToString())
                         filelocation = pictureFileList.Item(selection).ToString()
