@@ -685,7 +685,7 @@ Partial Public Class frmblank
                 End If
             Else
                 ' This mirrors the WebView2 branch for the older browser control.
-                If webbrowser1control.Url.ToString.Contains("about:blank") = False AndAlso webbrowser1control.Url <> Nothing Then
+                If webbrowser1control.Url <> Nothing AndAlso webbrowser1control.Url.ToString.Contains("about:blank") = False Then
                     Dim e2 As String = InputBox("Please enter a valid web/local URL address." & "The current browser URL is displayed below.", " ", webbrowser1control.Url.ToString)
                     If e2 <> Nothing Then
                         If webbrowser1control.Visible = True Then
