@@ -135,8 +135,8 @@ Partial Public Class frmblank
 
     End Sub
     Private Sub nexttableft()
-        Dim number As Integer = Tabcontrol1.SelectedTab.TabIndex
-        ' Moves one position left from the number TabIndex gives and wraps -1 to the last index;
+        Dim number As Integer = Tabcontrol1.SelectedIndex
+        ' Moves one position left from the selected tab's position and wraps -1 to the last index;
         ' with 3 tabs, 0 becomes 2.
         number = number - 1
         If number = -1 Then
@@ -145,7 +145,7 @@ Partial Public Class frmblank
         Tabcontrol1.SelectedTab = Tabcontrol1.TabPages(number)
     End Sub
     Private Sub nexttabright()
-        Dim number As Integer = Tabcontrol1.SelectedTab.TabIndex
+        Dim number As Integer = Tabcontrol1.SelectedIndex
         ' Moves one position right and wraps TabCount back to 0; with 3 tabs, 2 becomes 0.
         number = number + 1
         If number = Tabcontrol1.TabCount Then
