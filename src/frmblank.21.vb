@@ -472,12 +472,14 @@ Partial Public Class frmblank
 
         gp.AddRectangle(New Rectangle(0, 0, Width, Height))
         obj.Region = New Region(gp)
+        gp.Dispose()
     End Sub
     Public Sub circleform(obj As Form)
         Dim gp As New Drawing2D.GraphicsPath
 
         gp.AddEllipse(New Rectangle(0, 0, Width, Height))
         obj.Region = New Region(gp)
+        gp.Dispose()
     End Sub
     ''' <summary>
     ''' Each corner is a quarter arc in a 40x40 box (radius 20); obj must be at least 80 wide and
@@ -497,6 +499,7 @@ Partial Public Class frmblank
         gp.CloseFigure()
 
         obj.Region = New Region(gp)
+        gp.Dispose()
     End Sub
     Private Sub MDIclient_MouseMove(sender As Object, e As MouseEventArgs) Handles Label1.MouseMove, Label3.MouseMove, Label2.MouseMove, Label4.MouseMove, Label5.MouseMove, Label8.MouseMove, Label7.MouseMove, Label6.MouseMove
         If moveform00 Then
