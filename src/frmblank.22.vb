@@ -19,6 +19,7 @@ Partial Public Class frmblank
             ' current list length. If pictureFileList is Nothing, the exception is swallowed and
             ' the box stays as it was.
             If ToolStripComboBox1.Items.Count = 0 OrElse filelistlot <> pictureFileList.Count Then
+                ToolStripComboBox1.Items.Clear()
                 ' count1 always restarts at 1, and var6 ends at 0.
                 var6 = 1
                 If var6 = 1 Then
@@ -39,6 +40,7 @@ Partial Public Class frmblank
         'fill dropdown box on right click with all the loaded file names
         Try
             If ToolStripComboBox2.Items.Count = 0 OrElse filelistlot <> pictureFileList.Count Then
+                ToolStripComboBox2.Items.Clear()
                 var6 = 1
                 If var6 = 1 Then
                     count2 = 1
