@@ -129,16 +129,17 @@ Partial Public Class frmblank
     End Sub
     ''' <summary>
     ''' This runs on both NavigationStarting and NavigationCompleted, so it repeats for every
-    ''' navigation. It works on wb2c, the control last chosen by setvariables, not on the control
-    ''' that raised the event.
+    ''' navigation. It works on the control that raised the event.
     ''' </summary>
-    Private Sub setsettings()
+    Private Sub setsettings(sender As Object, e As EventArgs)
         Try
             ' Until the core exists, CoreWebView2 is Nothing and this Try ends silently; the
             ' second Try is kept separate so the panel still gets focus.
-            AddHandler wb2c.CoreWebView2.NewWindowRequested, AddressOf CoreWebView2_NewWindowRequested
+            Dim wv As Microsoft.Web.WebView2.WinForms.WebView2 = TryCast(sender, Microsoft.Web.WebView2.WinForms.WebView2)
+            RemoveHandler wv.CoreWebView2.NewWindowRequested, AddressOf CoreWebView2_NewWindowRequested
+            AddHandler wv.CoreWebView2.NewWindowRequested, AddressOf CoreWebView2_NewWindowRequested
             var8 = 0
-            wb2c.CoreWebView2.Settings.AreDevToolsEnabled = False
+            wv.CoreWebView2.Settings.AreDevToolsEnabled = False
         Catch
         End Try
         Try
@@ -458,8 +459,8 @@ Partial Public Class frmblank
                     Else
                         Dim selind As Integer
                         Try
-                            ' A control is disposed only when the matching cached field refers to
-                            ' it; otherwise the page is removed without a Dispose call here.
+                            ' A control is disposed here when the matching cached field refers to
+                            ' it; the page and its remaining controls are disposed after removal.
                             If webviewinstalled = True AndAlso wb2c Is TryCast(Tabcontrol1.SelectedTab.Controls(0), Microsoft.Web.WebView2.WinForms.WebView2) Then
                                 wb2c.Dispose()
                             ElseIf webviewinstalled = False AndAlso webbrowser1control Is TryCast(Tabcontrol1.SelectedTab.Controls(0), CustomWebBrowser) Then
@@ -471,13 +472,15 @@ Partial Public Class frmblank
                         End Try
                         ' The index must be read before Remove, while SelectedTab is still the
                         ' closing page.
-                        selind = Tabcontrol1.SelectedTab.TabIndex
-                        Tabcontrol1.TabPages.Remove(Tabcontrol1.SelectedTab)
+                        Dim closingpage As TabPage = Tabcontrol1.SelectedTab
+                        selind = Tabcontrol1.SelectedIndex
+                        Tabcontrol1.TabPages.Remove(closingpage)
+                        closingpage.Dispose()
 
                         If selind - 1 = -1 Then
                             selind = Tabcontrol1.TabCount
                         End If
-                        ' The page at position selind - 1 is selected; for example, TabIndex 3
+                        ' The page at position selind - 1 is selected; for example, position 3
                         ' selects TabPages(2) after the removal.
                         Tabcontrol1.SelectedTab = Tabcontrol1.TabPages(selind - 1)
                         setvariables()
@@ -506,8 +509,10 @@ Partial Public Class frmblank
                             End If
                         Catch
                         End Try
-                        selind = Tabcontrol1.SelectedTab.TabIndex
-                        Tabcontrol1.TabPages.Remove(Tabcontrol1.SelectedTab)
+                        Dim closingpage As TabPage = Tabcontrol1.SelectedTab
+                        selind = Tabcontrol1.SelectedIndex
+                        Tabcontrol1.TabPages.Remove(closingpage)
+                        closingpage.Dispose()
 
                         If selind - 1 = -1 Then
                             selind = Tabcontrol1.TabCount
