@@ -60,10 +60,14 @@ Partial Public Class frmblank
                         MsgBox("The selected folder contains too many subdirectories! Please choose a different folder.", vbExclamation, "")
                     End Try
                 Case MsgBoxResult.No
-                    ' This scan has no Catch, so its exceptions reach the caller.
-                    For Each foundFile1 As String In My.Computer.FileSystem.GetFiles(filelocation3, FileIO.SearchOption.SearchTopLevelOnly, discfiletypes)
-                        newList1.Add(foundFile1)
-                    Next
+                    ' A failure during the top-level scan ends it with a message.
+                    Try
+                        For Each foundFile1 As String In My.Computer.FileSystem.GetFiles(filelocation3, FileIO.SearchOption.SearchTopLevelOnly, discfiletypes)
+                            newList1.Add(foundFile1)
+                        Next
+                    Catch ex As Exception
+                        MsgBox(ex.Message, vbExclamation, "")
+                    End Try
                 Case MsgBoxResult.Cancel
                     Exit Select
             End Select

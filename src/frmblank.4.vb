@@ -339,12 +339,14 @@ Partial Public Class frmblank
                                         MsgBox("The selected folder contains too many subdirectories! Please choose a different folder.", MsgBoxStyle.Exclamation, "")
                                     End Try
                                 ElseIf result = MsgBoxResult.No Then
-                                    ' The top-level scan has no handler of its own. A failure here
-                                    ' reaches the handler below, which shows the Media Foundation
-                                    ' message and exits Load.
-                                    For Each foundfile As String In My.Computer.FileSystem.GetFiles(filelocation3, FileIO.SearchOption.SearchTopLevelOnly, discfiletypes)
-                                        pictureFileList.Add(foundfile)
-                                    Next foundfile
+                                    ' A failure during the top-level scan ends it with a message.
+                                    Try
+                                        For Each foundfile As String In My.Computer.FileSystem.GetFiles(filelocation3, FileIO.SearchOption.SearchTopLevelOnly, discfiletypes)
+                                            pictureFileList.Add(foundfile)
+                                        Next foundfile
+                                    Catch ex As Exception
+                                        MsgBox(ex.Message, MsgBoxStyle.Exclamation, "")
+                                    End Try
                                 ElseIf result = MsgBoxResult.Cancel Then
                                 End If
                             Else
@@ -358,9 +360,13 @@ Partial Public Class frmblank
                                         MsgBox("The selected folder contains too many subdirectories! Please choose a different folder.", MsgBoxStyle.Exclamation, "")
                                     End Try
                                 ElseIf result = MsgBoxResult.No Then
-                                    For Each foundfile As String In My.Computer.FileSystem.GetFiles(filelocation3, FileIO.SearchOption.SearchTopLevelOnly, discfiletypes)
-                                        newlist.Add(foundfile)
-                                    Next foundfile
+                                    Try
+                                        For Each foundfile As String In My.Computer.FileSystem.GetFiles(filelocation3, FileIO.SearchOption.SearchTopLevelOnly, discfiletypes)
+                                            newlist.Add(foundfile)
+                                        Next foundfile
+                                    Catch ex As Exception
+                                        MsgBox(ex.Message, MsgBoxStyle.Exclamation, "")
+                                    End Try
                                 ElseIf result = MsgBoxResult.Cancel Then
                                 End If
                             End If
