@@ -288,20 +288,30 @@ Partial Public Class frmblank
             For i As Integer = 0 To pictureFileList.Count - 1
                 Dim selectedImage As System.Drawing.Image = Nothing 'reset variable to show another image
                 Dim selectedImage0 As System.Drawing.Image = Nothing
-                ' The shell's medium thumbnail is taken, not the full picture.
-                Using shellFile As ShellFile = ShellFile.FromFilePath(pictureFileList.Item(i))
-                    selectedImage = shellFile.Thumbnail.MediumBitmap
-                End Using
-                Dim varwidth As Integer = selectedImage.Width
-                Dim varheight As Integer = selectedImage.Height
-                If selectedImage IsNot Nothing Then
-                    If selectedImage.Width > selectedImage.Height Then
-                        selectedImage0 = selectedImage.GetThumbnailImage(selectedImage.Width, selectedImage.Height, Nothing, IntPtr.Zero)
-                    Else
-                        selectedImage0 = selectedImage.GetThumbnailImage(selectedImage.Width, selectedImage.Height, Nothing, IntPtr.Zero)
+                Try
+                    ' The shell's medium thumbnail is taken, not the full picture.
+                    Using shellFile As ShellFile = ShellFile.FromFilePath(pictureFileList.Item(i))
+                        selectedImage = shellFile.Thumbnail.MediumBitmap
+                    End Using
+                    Dim varwidth As Integer = selectedImage.Width
+                    Dim varheight As Integer = selectedImage.Height
+                    If selectedImage IsNot Nothing Then
+                        If selectedImage.Width > selectedImage.Height Then
+                            selectedImage0 = selectedImage.GetThumbnailImage(selectedImage.Width, selectedImage.Height, Nothing, IntPtr.Zero)
+                        Else
+                            selectedImage0 = selectedImage.GetThumbnailImage(selectedImage.Width, selectedImage.Height, Nothing, IntPtr.Zero)
+                        End If
+                        Using bmpCopy As New Bitmap(selectedImage0)
+                            thumbimages.Add(setimagefile0(bmpCopy))
+                        End Using
+                        selectedImage0.Dispose()
+                        selectedImage.Dispose()
                     End If
-                    thumbimages.Add(setimagefile0(New Bitmap(selectedImage0)))
-                End If
+                Catch
+                    If selectedImage0 IsNot Nothing Then selectedImage0.Dispose()
+                    If selectedImage IsNot Nothing Then selectedImage.Dispose()
+                    thumbimages.Add(My.Resources.black)
+                End Try
             Next
             For I As Integer = 0 To NewGrid.ColumnCount * NewGrid.RowCount - 1
                 If I < pictureFileList.Count Then
@@ -365,15 +375,17 @@ Partial Public Class frmblank
         If neww > newh Then
             neww = newh
             newh = (newh * imagefile.Width) / neww
-            imagefile1 = New System.Drawing.Bitmap(neww, newh)
+            imagefile1 = New System.Drawing.Bitmap(newh, neww)
         Else
             newh = neww
             neww = (neww * imagefile.Height) / newh
-            imagefile1 = New System.Drawing.Bitmap(neww, newh)
+            imagefile1 = New System.Drawing.Bitmap(newh, neww)
         End If
         ' The image fills 99 percent of the canvas, leaving a thin empty edge at the right and
         ' bottom. On a 100-pixel canvas, 99 pixels are drawn.
-        System.Drawing.Graphics.FromImage(imagefile1).DrawImage(imagefile, 0, 0, CSng(0.99 * imagefile1.Width), CSng(0.99 * imagefile1.Height))
+        Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(imagefile1)
+            g.DrawImage(imagefile, 0, 0, CSng(0.99 * imagefile1.Width), CSng(0.99 * imagefile1.Height))
+        End Using
 
         Return imagefile1
     End Function
