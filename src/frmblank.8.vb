@@ -159,7 +159,7 @@ Partial Public Class frmblank
             End If
             Me.AxWindowsMediaPlayer1.Visible = True
         Catch
-
+            Me.AxWindowsMediaPlayer1.Visible = True
         End Try
     End Sub
     ''' <summary>
