@@ -396,15 +396,16 @@ Partial Public Class frmmp4tube
                     End If
 
 
-                ' The top-level scan runs inside the Try itself, so the list is cleared before a
-                ' failure can be detected.
+                ' The top-level scan is read in full inside the Try before the list is cleared, so
+                ' a failure leaves the old list.
                 Case MsgBoxResult.No
                     pictureFolder = FolderBrowserDialog1.SelectedPath
                     Try
 
+                        Dim topFiles As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(pictureFolder, FileIO.SearchOption.SearchTopLevelOnly, filetypes)
                         pictureFileList.Clear()
 
-                        For Each strFile As String In My.Computer.FileSystem.GetFiles(pictureFolder, FileIO.SearchOption.SearchTopLevelOnly, filetypes)
+                        For Each strFile As String In topFiles
 
                             pictureFileList.Add(strFile)
 
@@ -498,9 +499,10 @@ Partial Public Class frmmp4tube
                     pictureFolder = FolderBrowserDialog1.SelectedPath
                     Try
 
+                        Dim topFiles As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(pictureFolder, FileIO.SearchOption.SearchTopLevelOnly, filetypes)
                         pictureFileList.Clear()
 
-                        For Each strFile As String In My.Computer.FileSystem.GetFiles(pictureFolder, FileIO.SearchOption.SearchTopLevelOnly, filetypes)
+                        For Each strFile As String In topFiles
 
                             pictureFileList.Add(strFile)
 
