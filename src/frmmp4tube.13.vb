@@ -60,6 +60,7 @@ Partial Public Class frmmp4tube
                         If sortwindowsvar = 0 Then
                             For k As Integer = 0 To cols - 1
                                 For m As Integer = 0 To rows - 1
+                                    If i >= Me.MdiChildren.Count Then Exit For
                                     ' i advances only in the Maximized and Normal branches, so the
                                     ' main window must be in one of those states for the While to
                                     ' finish.
@@ -123,6 +124,7 @@ Partial Public Class frmmp4tube
                             ' - 1, rows - 1) and filling moves up the last column.
                             For k As Integer = cols - 1 To 0 Step -1
                                 For m As Integer = rows - 1 To 0 Step -1
+                                    If i >= Me.MdiChildren.Count Then Exit For
                                     If Me.WindowState = FormWindowState.Maximized Then
                                         If Me.ToolStrip2.Visible = False Then
                                             If Me.MdiChildren.Count = 1 Then
@@ -198,6 +200,7 @@ Partial Public Class frmmp4tube
                             ' Forward order, column by column, as in the zoom branch.
                             For k As Integer = 0 To cols - 1
                                 For m As Integer = 0 To rows - 1
+                                    If i >= Me.MdiChildren.Count Then Exit For
                                     If Me.WindowState = FormWindowState.Maximized Then
                                         If Me.ToolStrip2.Visible = False Then
                                             If Me.MdiChildren.Count = 1 Then
@@ -236,6 +239,7 @@ Partial Public Class frmmp4tube
                             ' branch.
                             For k As Integer = cols - 1 To 0 Step -1
                                 For m As Integer = rows - 1 To 0 Step -1
+                                    If i >= Me.MdiChildren.Count Then Exit For
                                     If Me.WindowState = FormWindowState.Maximized Then
                                         If Me.ToolStrip2.Visible = False Then
 
