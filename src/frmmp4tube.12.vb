@@ -336,7 +336,7 @@ Partial Public Class frmmp4tube
 
             Dim i = 0
 
-            While i < Me.MdiChildren.Count
+            While i < Me.MdiChildren.Count AndAlso Me.WindowState <> FormWindowState.Minimized
 
                 ' A remainder adds columns so that every child gets a cell. For 5, 5 Mod 2 = 1 and
                 ' b += Ceiling(1 / 2) = 1, giving 3 columns by 2 rows, 6 cells. For 7, b = 3 and c
@@ -457,7 +457,7 @@ Partial Public Class frmmp4tube
                     Dim c As Integer = Math.Floor(mdicount / b)
                     Dim i = 0
 
-                    While i < Me.MdiChildren.Count
+                    While i < Me.MdiChildren.Count AndAlso Me.WindowState <> FormWindowState.Minimized
 
                         If mdicount Mod c > 0 Then
 

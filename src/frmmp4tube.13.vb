@@ -28,7 +28,7 @@ Partial Public Class frmmp4tube
                     Dim i As Integer = 0
                     ' i counts grid cells filled, not columns or rows; each filled cell moves on
                     ' to the next child.
-                    While i < Me.MdiChildren.Count
+                    While i < Me.MdiChildren.Count AndAlso Me.WindowState <> FormWindowState.Minimized
                         ' Runs on every pass of the While, so cols keeps growing while mdicount
                         ' Mod rows stays nonzero. With mdicount = 5 (cols 2, rows 2), 5 Mod 2 = 1,
                         ' so cols becomes 2 + Ceiling(1 / 2) = 3, giving 3 x 2 = 6 cells for 5
@@ -62,8 +62,7 @@ Partial Public Class frmmp4tube
                                 For m As Integer = 0 To rows - 1
                                     If i >= Me.MdiChildren.Count Then Exit For
                                     ' i advances only in the Maximized and Normal branches, so the
-                                    ' main window must be in one of those states for the While to
-                                    ' finish.
+                                    ' While is skipped while the main window is minimized.
                                     If Me.WindowState = FormWindowState.Maximized Then
                                         If Me.ToolStrip2.Visible = False Then
                                             ' A single child and several children use different
@@ -187,7 +186,7 @@ Partial Public Class frmmp4tube
                     rows = Math.Floor(mdicount / cols)
 
                     Dim i As Integer = 0
-                    While i < Me.MdiChildren.Count
+                    While i < Me.MdiChildren.Count AndAlso Me.WindowState <> FormWindowState.Minimized
                         ' Same grid adjustment as the zoom branch, so both modes lay out the same
                         ' cells.
                         If mdicount Mod rows > 0 Then

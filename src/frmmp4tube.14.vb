@@ -40,7 +40,7 @@ Partial Public Class frmmp4tube
                     Dim index As Integer = 0
                     ' Each pass of the For loops below visits x * y cells and advances index once
                     ' per cell, so one pass places up to x * y children.
-                    While index < Me.MdiChildren.Count
+                    While index < Me.MdiChildren.Count AndAlso Me.WindowState <> FormWindowState.Minimized
                         ' When mdicount does not split evenly into rows, columns are added.
                         ' Example: mdicount 5 starts at x = 2, y = 2. 5 Mod 2 = 1, so x becomes 2
                         ' + Ceiling(1 / 2) = 3, a 3 by 2 grid with one spare cell.
@@ -73,6 +73,7 @@ Partial Public Class frmmp4tube
                             For k = 0 To x - 1
                                 Dim h As Integer
                                 For h = 0 To y - 1
+                                    If index >= Me.MdiChildren.Count Then Exit For
                                     ' Only the Maximized and Normal states place a window and
                                     ' advance index. In any other state neither branch runs and
                                     ' index stays where it is.
@@ -134,6 +135,7 @@ Partial Public Class frmmp4tube
                             For k = x - 1 To 0 Step -1
                                 Dim h As Integer
                                 For h = y - 1 To 0 Step -1
+                                    If index >= Me.MdiChildren.Count Then Exit For
                                     If Me.WindowState = FormWindowState.Maximized Then
                                         If ToolStrip2.Visible = False Then
                                             If Me.MdiChildren.Count = 1 Then
@@ -432,6 +434,7 @@ Partial Public Class frmmp4tube
                     Else
                         Me.MdiChildren(index + 1).Focus()
                     End If
+                    Exit For
                 End If
             Next
         Catch ex As Exception
