@@ -316,19 +316,20 @@ Partial Public Class frmmp4tube
                     tilevar = 0
 
                     Try
-                        ' Each child overwrites me12, so after the loop it only reflects whether
-                        ' the last child enumerated is a disc window.
+                        ' me12 ends True only when every child enumerated is a disc window; the
+                        ' first other child clears it and ends the loop.
                         For Each frm18 As frmblank In MdiChildren
                             If frm18.loading = 5 Then
                                 me12 = True
                                 me12a = me12a + 1
                             Else
                                 me12 = False
+                                Exit For
                             End If
                         Next
                     Catch
                     End Try
-                    ' A disc window opens only when no child exists or the last child is itself a
+                    ' A disc window opens only when no child exists or every child is itself a
                     ' disc window.
                     If MdiChildren.Count = 0 Or me12 = True Then
                         Try
@@ -364,6 +365,7 @@ Partial Public Class frmmp4tube
 
                         End If
                     Else
+                        If tilefinder = 1 Then tilevar = 1 Else tilevar = 0
                         MsgBox("The DVD/Blu-ray disc player requires all other player instances to be closed initially in order to function correctly. Please close every other open instance of the player and try again.", MsgBoxStyle.Exclamation, " ")
                     End If
                 End If
@@ -388,6 +390,7 @@ Partial Public Class frmmp4tube
                                     me12a = me12a + 1
                                 Else
                                     me12 = False
+                                    Exit For
                                 End If
                             Next
                         Catch
@@ -423,6 +426,7 @@ Partial Public Class frmmp4tube
                                 End If
                             End If
                         Else
+                            If tilefinder = 1 Then tilevar = 1 Else tilevar = 0
                             MsgBox("The DVD/Blu-ray disc player requires all other player instances to be closed initially in order to function correctly. Please close every other open instance of the player and try again.", MsgBoxStyle.Exclamation, " ")
                         End If
                     End If
