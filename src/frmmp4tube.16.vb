@@ -396,7 +396,6 @@ Partial Public Class frmmp4tube
                 If e.Delta > 0 Then 'mouse scroll up
                     Cover.Opacity += 0.05
                 Else
-                    Cover.Opacity -= 0.05
                     If Cover.Opacity <= 0.05 Then
                         Cover.Opacity = 0.01
                     Else
