@@ -255,9 +255,8 @@ Partial Public Class frmmp4tube
 
         For i As Integer = 0 To playlistfiletypes0.Count - 1
             ' The match is a case-insensitive substring test, not an equality test. An argument
-            ' with no extension gives an empty string, which IndexOf finds at 0, so it counts as a
-            ' match.
-            If playlistfiletypes0(i).IndexOf(Path.GetExtension(cmdLineArgs(1).ToString()), 0, StringComparison.CurrentCultureIgnoreCase) > -1 Then
+            ' with no extension gives an empty string, which never counts as a match.
+            If Path.GetExtension(cmdLineArgs(1).ToString()) <> "" AndAlso playlistfiletypes0(i).IndexOf(Path.GetExtension(cmdLineArgs(1).ToString()), 0, StringComparison.CurrentCultureIgnoreCase) > -1 Then
                 playlistpathextension = True
                 Exit For
             End If
@@ -270,7 +269,7 @@ Partial Public Class frmmp4tube
     Public Function pathextension() As Boolean
 
         For i As Integer = 0 To filetypes2.Count - 1
-            If filetypes2(i).IndexOf(Path.GetExtension(cmdLineArgs(1).ToString()), 0, StringComparison.CurrentCultureIgnoreCase) > -1 Then
+            If Path.GetExtension(cmdLineArgs(1).ToString()) <> "" AndAlso filetypes2(i).IndexOf(Path.GetExtension(cmdLineArgs(1).ToString()), 0, StringComparison.CurrentCultureIgnoreCase) > -1 Then
                 pathextension = True
                 Exit For
             End If
@@ -437,8 +436,8 @@ Partial Public Class frmmp4tube
                 ' format.
                 filename0 = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\rec_" + Now.ToString.Replace("/", ".").Replace(":", ".") & ".mp4"
                 Try
-                    ' cmdRecord handles its own exceptions, so the buttons and timer below are
-                    ' switched over even when recording did not start.
+                    ' cmdRecord passes its exceptions on, so the buttons and timer below are
+                    ' switched over only when recording started.
                     cmdRecord()
                     Timer4.Enabled = True
                     Timer4.Start()
@@ -448,6 +447,7 @@ Partial Public Class frmmp4tube
                     Button6.Enabled = False
                     ToolStripComboBox3.Enabled = False
                 Catch
+                    recordvar = 0
                     Dim result As MsgBoxResult = MsgBox("Please install FFmpeg in order to encode MP4 files.", MsgBoxStyle.YesNo, " ")
                     If (result = MsgBoxResult.Yes) Then
                         System.Diagnostics.Process.Start("https://ffmpeg.org/")
@@ -475,17 +475,19 @@ Partial Public Class frmmp4tube
                 Button1.Enabled = False
 
 
+                Dim gifsaved As Boolean = True
                 Try
                     ' The GIF is named from the time of stopping, not the time of starting.
                     GIF.EncodeAnimatedGif(Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\rec_" + Now.ToString.Replace("/", ".").Replace(":", ".") & ".gif")
                 Catch
+                    gifsaved = False
                     MsgBox("Please allow the application to proceed and try again.", MsgBoxStyle.Exclamation, " ")
                 End Try
 
                 filecount += 1
 
                 recordvar = 0
-                MsgBox("Saved GIF file to Desktop.", MsgBoxStyle.Information + vbOKOnly, "")
+                If gifsaved Then MsgBox("Saved GIF file to Desktop.", MsgBoxStyle.Information + vbOKOnly, "")
                 ' The buffer is cleared and the encoder disposed after each save, so the next
                 ' recording starts empty.
                 GIF.ClearBuffer()
@@ -523,8 +525,7 @@ Partial Public Class frmmp4tube
     End Sub
     Private Sub cmdRecord()
 
-        ' Every exception in this method is swallowed, so a bad setting means no recording and no
-        ' message.
+        ' Every exception in this method is passed on to the caller, which shows a message.
         Try
 
 
@@ -588,7 +589,7 @@ Partial Public Class frmmp4tube
             End If
 
             ScreenRecorder.Rotate = 0
-            ScreenRecorder.WatermarkFont = New Font(New Font("Arial", 16), FontStyle.Regular)
+            ScreenRecorder.WatermarkFont = New Font("Arial", 16, FontStyle.Regular)
             ScreenRecorder.WatermarkFontColor = color
             ScreenRecorder.WatermarkText = text
             ' The file name is built here again, separately from filename0, from the current time.
@@ -630,7 +631,7 @@ Partial Public Class frmmp4tube
             ' Record is called last, after every property above has been set.
             ScreenRecorder.Record()
         Catch
-
+            Throw
         End Try
     End Sub
 
