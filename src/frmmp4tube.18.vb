@@ -140,6 +140,7 @@ Partial Public Class frmmp4tube
         setcolor.var3 = randomcolorvar3
         setcolor.var4 = randomcolorvar4
         setcolor.ShowDialog()
+        setcolor.Dispose()
 
     End Sub
     ''' <summary>
@@ -309,12 +310,17 @@ Partial Public Class frmmp4tube
     End Sub
     Public Shared Sub closecover()
         ' Clearing the list first means Timer6 hides the overlay even if a later line here fails.
+        Dim oldframes = CoverBitMaps.ToArray()
         CoverBitMaps.Clear()
         Cover.Visible = False
         Cover.BackgroundImage = Nothing
+        For Each frame As Image In oldframes
+            frame.Dispose()
+        Next
 
 
     End Sub
+    Private coverhooked As Form
     Private Sub OverlayImageToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OverlayImageToolStripMenuItem.Click
 
         Try
@@ -336,9 +342,12 @@ Partial Public Class frmmp4tube
                     ImageCount = Nothing
                     Cover.BackgroundImage = Nothing
                     Cover.BackgroundImageLayout = ImageLayout.Stretch
-                    AddHandler Cover.MouseMove, AddressOf covermove
-                    AddHandler Cover.MouseClick, AddressOf MenuStrip2.Focus
-                    AddHandler Cover.PreviewKeyDown, AddressOf Me.menustrip2_KeyDown
+                    If coverhooked IsNot Cover Then
+                        AddHandler Cover.MouseMove, AddressOf covermove
+                        AddHandler Cover.MouseClick, AddressOf MenuStrip2.Focus
+                        AddHandler Cover.PreviewKeyDown, AddressOf Me.menustrip2_KeyDown
+                        coverhooked = Cover
+                    End If
                     OverlayImageToolStripMenuItem.Checked = True
 
                     ' Each frame is copied into its own Bitmap, so the frames stay usable after
