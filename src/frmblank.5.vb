@@ -101,6 +101,8 @@ Partial Public Class frmblank
                 g.DrawLine(gradPen, w - i, (0 * ratiowh), w, (w - i) * ratiowh)
                 g.DrawLine(gradPen, (w - i), w * ratiowh, w, i * ratiowh)
             Next
+            gradPen.Dispose()
+            gradBrush.Dispose()
         End Using
         ' Return the Bitmap
         Return bmp

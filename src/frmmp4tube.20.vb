@@ -215,6 +215,8 @@ Partial Public Class frmmp4tube
                 graphics_obj.DrawLine(gradient_pen,
                     dx - x, dx * dy, dx, x * dy)
             Next x
+            gradient_pen.Dispose()
+            gradient_brush.Dispose()
         End Using
 
         ' Return the result.
@@ -296,8 +298,8 @@ Friend Class gifFromScreen
         ImageBuffer.Clear()
     End Sub
     Public Sub EncodeAnimatedGif(ByVal Path As String)
-        ' All errors are swallowed, so a failed save may leave no file or a partial one, and the
-        ' caller is not told.
+        ' Errors are passed on to the caller, which reports them; a failed save may leave no file
+        ' or a partial one.
         Try
             Dim Encoder As New AnimatedGifEncoder
             For Each ImageFrame As Bitmap In ImageBuffer
@@ -307,22 +309,26 @@ Friend Class gifFromScreen
             Encoder.MetadataString = Me.MetadataComment
             Encoder.Repeat = Me.Repeat
             ' FileMode.Create overwrites any existing file at Path.
-            Dim fs As New FileStream(Path, FileMode.Create)
-            Encoder.Save(fs)
-            fs.Flush()
-            fs.Close()
+            Using fs As New FileStream(Path, FileMode.Create)
+                Encoder.Save(fs)
+                fs.Flush()
+                fs.Close()
+            End Using
         Catch
+            Throw
         End Try
 
     End Sub
     Private Sub CaptureTimer_Tick(sender As Object, e As EventArgs) Handles CaptureTimer.Tick
-        ' Each tick adds one new frame. The buffer owns these bitmaps and keeps growing until
-        ' ClearBuffer or Dispose is called.
-        Me.ImageBuffer.Add(ScreenCapture.GetScreenShot(Me.CaptureLocation, Me.CaptureSize, Me.CaptureCursor))
+        ' Each tick adds one new frame when the capture succeeds. The buffer owns these bitmaps
+        ' and keeps growing until ClearBuffer or Dispose is called.
+        Dim Frame As Bitmap = ScreenCapture.GetScreenShot(Me.CaptureLocation, Me.CaptureSize, Me.CaptureCursor)
+        If Frame IsNot Nothing Then Me.ImageBuffer.Add(Frame)
     End Sub
     Protected Overridable Sub Dispose(disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
+                Me.CaptureTimer.Stop()
                 Try
                     For Each ImageFrame As Bitmap In Me.ImageBuffer
                         ImageFrame.Dispose()
@@ -350,6 +356,10 @@ Class ScreenCapture
 
     Private Declare Function CopyIcon Lib "User32" (ByVal hIcon As IntPtr) As IntPtr
 
+    Private Declare Function DestroyIcon Lib "User32" (ByVal hIcon As IntPtr) As Boolean
+
+    Private Declare Function DeleteObject Lib "gdi32" (ByVal hObject As IntPtr) As Boolean
+
     Private Declare Function GetCursorInfo Lib "User32" (ByRef pci As ScreenCapture.CURSORINFO) As Boolean
 
     Private Structure ICONINFO
@@ -375,7 +385,7 @@ Class ScreenCapture
     ''' Any exception leaves the function without a return value, so the caller receives Nothing.
     ''' </summary>
     Public Shared Function GetScreenShot(ByVal ShotLocation As Point, ByVal ShotSize As Size, ByVal IncludeCursor As Boolean) As Bitmap
-        Dim aShot As Bitmap
+        Dim aShot As Bitmap = Nothing
         Try
             aShot = New Bitmap(ShotSize.Width, ShotSize.Height)
             Using ImageGraphics As Graphics = Graphics.FromImage(aShot)
@@ -405,6 +415,7 @@ Class ScreenCapture
             End If
             Return aShot
         Catch
+            If aShot IsNot Nothing Then aShot.Dispose()
 
         End Try
     End Function
@@ -433,8 +444,13 @@ Class ScreenCapture
                 Dim myIcon = System.Drawing.Icon.FromHandle(CursorHandle)
                 ccImage.BMP = myIcon.ToBitmap()
                 ccImage.HotSpot = New Point(cursorX, cursorY)
+                myIcon.Dispose()
+                DeleteObject(iconInfo.hbmMask)
+                DeleteObject(iconInfo.hbmColor)
+                DestroyIcon(CursorHandle)
                 Return ccImage
             End If
+            DestroyIcon(CursorHandle)
         End If
         ' On failure the result has BMP = Nothing, which GetScreenShot checks before drawing.
         Return New CursorImage
