@@ -112,11 +112,14 @@ Partial Public Class frmmp4tube
     End Sub
 
     Private Sub getieversion()
-        Dim Value = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Internet Explorer").GetValue("svcUpdateVersion")
-        If Value Is Nothing Then
-            Value = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Internet Explorer").GetValue("Version")
+        Dim Value As Object
+        Using ieKey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Internet Explorer")
+            Value = ieKey.GetValue("svcUpdateVersion")
+            If Value Is Nothing Then
+                Value = ieKey.GetValue("Version")
 
-        End If
+            End If
+        End Using
         If Not Value Is Nothing Then
             '8.00.7600.16385
             Dim str = Value.ToString.Substring(0, Value.ToString.IndexOf("."c))
@@ -127,11 +130,14 @@ Partial Public Class frmmp4tube
     Private Sub selectnewieversion()
         Dim str As String = ""
         Dim out As Integer
-        Dim Value = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Internet Explorer").GetValue("svcUpdateVersion")
-        If Value Is Nothing Then
-            Value = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Internet Explorer").GetValue("Version")
+        Dim Value As Object
+        Using ieKey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Internet Explorer")
+            Value = ieKey.GetValue("svcUpdateVersion")
+            If Value Is Nothing Then
+                Value = ieKey.GetValue("Version")
 
-        End If
+            End If
+        End Using
         If Not Value Is Nothing Then
             '8.00.7600.16385
             str = Value.ToString.Substring(0, Value.ToString.IndexOf("."c))
@@ -161,11 +167,14 @@ Partial Public Class frmmp4tube
         ' The value name must match the running exe's file name. Here "Branotix" becomes
         ' "branotix_pro", and ".exe" is added below.
         program = programname.Replace(" ", "_").ToLower & "_pro"
-        Dim Value = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Internet Explorer").GetValue("svcUpdateVersion")
-        If Value Is Nothing Then
-            Value = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Internet Explorer").GetValue("Version")
+        Dim Value As Object
+        Using ieKey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Internet Explorer")
+            Value = ieKey.GetValue("svcUpdateVersion")
+            If Value Is Nothing Then
+                Value = ieKey.GetValue("Version")
 
-        End If
+            End If
+        End Using
         If Not Value Is Nothing Then
             '8.00.7600.16385
             str = Value.ToString.Substring(0, Value.ToString.IndexOf("."c))
@@ -191,7 +200,7 @@ Partial Public Class frmmp4tube
         Dim keyname1 As String = "HKEY_CURRENT_USER\"
         Dim keyname2 As String = "Software\Microsoft\Internet Explorer\Main\FeatureControl\FEATURE_BROWSER_EMULATION"
 
-        Dim val As String = Registry.CurrentUser.OpenSubKey(keyname2).GetValue(program & ".exe")
+        Dim val As String = Registry.GetValue(keyname1 & keyname2, program & ".exe", Nothing)
         ' SetValue creates the key path if it is missing. Passing an Integer stores a DWORD.
         Registry.SetValue(keyname1 & keyname2, program & ".exe", out)
 
@@ -435,6 +444,13 @@ Partial Public Class frmmp4tube
                                     Me.Show()
                                     retrieveuserregistration()
                                 Catch
+                                    Me.Enabled = True
+                                    Me.WindowState = FormWindowState.Minimized
+                                    Me.WindowState = FormWindowState.Normal
+                                    Me.BackColor = Color.Black
+                                    Me.Opacity = 100
+                                    Me.Visible = True
+                                    Me.Show()
                                 End Try
 
                             Case MsgBoxResult.Cancel
