@@ -79,10 +79,12 @@ Partial Public Class frmmp4tube
                             End If
                         End If
                     Next
-                    For Each control As Control In Me.MdiChildren
-                        If TypeOf control Is PictureBox Then
-                            control.Invalidate()
-                        End If
+                    For Each child As Form In Me.MdiChildren
+                        For Each control As Control In child.Controls
+                            If TypeOf control Is PictureBox Then
+                                control.Invalidate()
+                            End If
+                        Next
                     Next
                 End If
             End If
