@@ -86,6 +86,19 @@ Public Class TileJobTests
         MainWindowTests.Answer("9")
         tile.jumptotrackToolStripMenuItem6.PerformClick()
         Assert.Equal(a, tile.PictureBox1.ImageLocation)
+        ' With a path listed twice, the later copy keeps its own item number.
+        tile.pictureFileList.Add(a)
+        tile.PreviousImageLeftToolStripMenuItem.PerformClick()
+        Assert.Equal(a, tile.PictureBox1.ImageLocation)
+        Assert.Equal(3, tile.selectedfile)
+    End Sub
+
+    <Fact>
+    Public Sub SortingBySizeLeavesOutAListedFileThatIsGone()
+        Dim a = MakeFile("a.png"), b = MakeFile("b.png")
+        Dim tile = OpenTile(1, New List(Of String) From {b, Path.Combine(folder, "gone.png"), a})
+        tile.ByDirectoryToolStripMenuItem.PerformClick()
+        Assert.Equal({a, b}, tile.pictureFileList)
     End Sub
 
     <Fact>
@@ -115,6 +128,41 @@ Public Class TileJobTests
     End Sub
 
     <Fact>
+    Public Sub MovesAndClosesGoByTabPositionAfterATabWasClosed()
+        Dim tile = OpenTile(7)
+        For i = 1 To 3
+            tile.newtabToolStripMenuItem14.PerformClick()
+        Next
+        Dim pages = tile.Tabcontrol1.TabPages.Cast(Of TabPage)().ToList()
+        tile.Tabcontrol1.SelectedTab = pages(1)
+        tile.closetabToolStripMenuItem14.PerformClick()
+        Assert.Same(pages(0), tile.Tabcontrol1.SelectedTab)
+        ' The pages left are 0, 2 and 3, at positions 0, 1 and 2.
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        tile.Tabcontrol1.SelectedTab = pages(3)
+        GetType(frmblank).GetMethod("nexttableft", flags).Invoke(tile, Nothing)
+        Assert.Same(pages(2), tile.Tabcontrol1.SelectedTab)
+        GetType(frmblank).GetMethod("nexttabright", flags).Invoke(tile, Nothing)
+        Assert.Same(pages(3), tile.Tabcontrol1.SelectedTab)
+        tile.Tabcontrol1.SelectedTab = pages(2)
+        tile.closetabToolStripMenuItem14.PerformClick()
+        Assert.Equal({pages(0), pages(3)}, tile.Tabcontrol1.TabPages.Cast(Of TabPage)())
+        Assert.Same(pages(0), tile.Tabcontrol1.SelectedTab)
+    End Sub
+
+    <Fact>
+    Public Sub LoadUrlAsksForAnAddressBeforeAnyPageLoaded()
+        Dim tile = OpenTile(7)
+        Dim prompt As String = ""
+        AsPro(tile, Sub()
+                        MainWindowTests.Answer("https://example.org/", Sub(text) prompt = text)
+                        tile.LoadUrlToolStripMenuItem.PerformClick()
+                    End Sub)
+        Assert.Contains("Please enter a valid web/local URL address.", prompt)
+        Assert.Equal("https://example.org/", tile.tempurl)
+    End Sub
+
+    <Fact>
     Public Sub APdfOpensInATabWithItsPagesAndGoToPageMovesThere()
         Dim pdf As String = Path.Combine(folder, "three.pdf")
         Using document As New PdfSharp.Pdf.PdfDocument()
@@ -140,7 +188,7 @@ Public Class TileJobTests
 
     <Fact>
     Public Sub AGalleryPageLinksEveryChosenFile()
-        Dim files As String() = {MakeFile("a.png"), MakeFile("clip.mp4"), MakeFile("song.mp3")}
+        Dim files As String() = {MakeFile("a#1.png"), MakeFile("clip.MP4"), MakeFile("song.mp3")}
         Dim desktop As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
         Dim earlier = Directory.GetFiles(desktop, "gallery_*.html")
         Dim tile = OpenTile(7)
@@ -153,8 +201,9 @@ Public Class TileJobTests
             Dim html As String = IO.File.ReadAllText(page)
             Assert.Contains("COLUMN-COUNT: 2;", html)
             For Each file In files
-                Assert.Contains("<A HREF=""" & file & """>", html)
+                Assert.Contains("<A HREF=""" & file.Replace("#", "%23") & """>", html)
             Next
+            Assert.Contains("<A HREF=""" & files(1) & """><video name=", html)
         Finally
             IO.File.Delete(page)
         End Try
