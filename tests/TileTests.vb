@@ -65,6 +65,14 @@ Public Class TileTests
     End Sub
 
     <Fact>
+    Public Sub ResizingAnAudioTileKeepsThePlayerShown()
+        Dim tile = OpenTile(1, New List(Of String) From {MakeFile("song.mp3")})
+        tile.Width += 20
+        Application.DoEvents()
+        Assert.True(tile.AxWindowsMediaPlayer1.Visible)
+    End Sub
+
+    <Fact>
     Public Sub APlaylistTilePlaysItsM3u()
         Dim video As String = MakeFile("clip.mp4")
         MakeFile("b.png")
@@ -74,6 +82,12 @@ Public Class TileTests
         Assert.Equal(2, tile.AxWindowsMediaPlayer1.currentPlaylist.count)
         Assert.Equal(video, tile.AxWindowsMediaPlayer1.currentMedia.sourceURL)
         Assert.Equal(WMPLib.WMPPlayState.wmppsPlaying, tile.AxWindowsMediaPlayer1.playState)
+        ' Moving the playing item right takes the list out of the player and leaves playlist mode.
+        tile.MdiParent = Branotix.My.MyProject.Forms.frmmp4tube
+        MainWindowTests.AsPro(Sub() tile.MoveItemRightToolStripMenuItem.PerformClick())
+        Assert.Equal({Path.Combine(folder, "b.png"), video}, tile.pictureFileList)
+        Assert.Equal(1, tile.selection)
+        Assert.Equal("", tile.playlistfilepath)
     End Sub
 
     <Fact>
@@ -87,6 +101,31 @@ Public Class TileTests
             Next
         Next
         Assert.Equal(files, thumbnails)
+        Using wide As New Bitmap(200, 100)
+            Assert.Equal(New Size(200, 100), tile.setimagefile0(wide).Size)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RemoveContentShowsTheItemItSelects()
+        Dim tile = OpenTile(1, New List(Of String) From {MakeFile("a.png"), MakeFile("b.png"), MakeFile("c.png")})
+        ' The list edits run only for a tile of the main window; it need not be shown.
+        tile.MdiParent = Branotix.My.MyProject.Forms.frmmp4tube
+        Assert.Equal(0, tile.selection)
+        MainWindowTests.AsPro(Sub() tile.RemoveContentOToolStripMenuItem.PerformClick())
+        Assert.Equal(2, tile.pictureFileList.Count)
+        Assert.Equal(tile.pictureFileList(tile.selection), tile.PictureBox1.ImageLocation)
+    End Sub
+
+    <Fact>
+    Public Sub TheFileBoxesListEachFileOnceAfterTheListGrew()
+        Dim tile = OpenTile(1, New List(Of String) From {MakeFile("a.png"), MakeFile("b.png")})
+        tile.pictureFileList.Add(MakeFile("c.png"))
+        Dim opened = GetType(ToolStripDropDown).GetMethod("OnOpened", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        opened.Invoke(tile.ContextMenuStrip1, {EventArgs.Empty})
+        opened.Invoke(tile.ContextMenuStrip1, {EventArgs.Empty})
+        Assert.Equal({"1: a.png", "2: b.png", "3: c.png"}, tile.ToolStripComboBox1.Items.Cast(Of String)())
+        Assert.Equal({"1: a.png", "2: b.png", "3: c.png"}, tile.ToolStripComboBox2.Items.Cast(Of String)())
     End Sub
 
     <Fact>
