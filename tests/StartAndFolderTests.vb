@@ -1,4 +1,5 @@
 Imports Branotix
+Imports Microsoft.Win32
 
 ''' <summary>
 ''' Where the library comes from: the start folder in the settings file, the add-tile key (A),
@@ -19,6 +20,8 @@ Public Class StartAndFolderTests
     Private ReadOnly savedMsgvar As Integer = main.msgvar
     Private ReadOnly savedEnabled As Boolean = main.Enabled
     Private ReadOnly savedAddNew As Boolean = main.AddNewAToolStripMenuItem.Enabled
+    Private ReadOnly savedTileFolder As String = frmblank.pictureFolder
+    Private Const emulation As String = "Software\Microsoft\Internet Explorer\Main\FeatureControl\FEATURE_BROWSER_EMULATION"
     Private ReadOnly root As String = Path.Combine(Path.GetTempPath(), "branotix-" & Guid.NewGuid().ToString("N"))
 
     Public Sub New()
@@ -40,6 +43,9 @@ Public Class StartAndFolderTests
         main.msgvar = savedMsgvar
         main.Enabled = savedEnabled
         main.AddNewAToolStripMenuItem.Enabled = savedAddNew
+        frmblank.pictureFolder = savedTileFolder
+        ' The start test deletes the browser emulation key; it is back as stubs/RegistrySeed makes it.
+        Registry.CurrentUser.CreateSubKey(emulation).Close()
         If savedSettings Is Nothing Then
             IO.File.Delete(settings)
         Else
@@ -84,18 +90,22 @@ Public Class StartAndFolderTests
     ''' <summary>
     ''' Load runs once per window, so each start is a new main window; the shared default
     ''' instance stays as the other tests have it. A first run goes through the registration
-    ''' dialog, which is answered.
+    ''' dialog, which is answered. An argument without an extension is no file to open, and a
+    ''' first run on a host without the browser emulation key makes it.
     ''' </summary>
     <Fact>
     Public Sub StartLoadsTheSettingsFolderAndAFirstRunWritesTheSettingsFile()
-        Dim folder As String = MakeFolder("start", "a.png", "b.mp4", "notes.txt")
+        Dim folder As String = MakeFolder("start", "a.png", "b.mp4", "notes.txt", "readme")
         IO.File.WriteAllText(settings, "1:" & folder & ">**")
         Using started As New frmmp4tube
+            GetType(frmmp4tube).GetField("cmdLineArgs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(started, {"Branotix.exe", Path.Combine(folder, "readme")})
             started.Show()
+            Assert.Empty(started.MdiChildren)
             Assert.Equal({Path.Combine(folder, "a.png"), Path.Combine(folder, "b.mp4")}, Sorted(started.pictureFileList))
         End Using
 
         IO.File.Delete(settings)
+        Registry.CurrentUser.DeleteSubKeyTree(emulation, False)
         MainWindowTests.WhenShown(Of frmregistration)(Sub(dialog)
                                                           dialog.TextBox1.Text = "Alice"
                                                           dialog.TextBox2.Text = "KEY1"
@@ -105,6 +115,7 @@ Public Class StartAndFolderTests
             firstRun.Show()
             Assert.True(firstRun.Visible)
         End Using
+        Assert.Equal(11001, Registry.GetValue("HKEY_CURRENT_USER\" & emulation, "branotix_pro.exe", Nothing))
         Dim line As String = IO.File.ReadAllLines(settings)(0)
         Assert.StartsWith("1:", line)
         Assert.EndsWith("*Alice*KEY1", line)
@@ -141,6 +152,30 @@ Public Class StartAndFolderTests
         Dim expected = Sorted({Path.Combine(folder, "x.gif"), Path.Combine(folder, "y.mp3"), Path.Combine(folder, "sub", "z.png")})
         Assert.Equal(expected, Sorted(main.pictureFileList))
         Assert.Equal(expected, DirectCast(main.MdiChildren.Single(), frmblank).pictureFileList)
+
+        ' A folder gone before its top level is read keeps the library and the folder.
+        Dim gone As String = MakeFolder("gone", "w.png")
+        ChooseFolder(main.FolderBrowserDialog1, gone, "No", Sub() Directory.Delete(gone, True))
+        main.ViewFolderDToolStripMenuItem.PerformClick()
+        Assert.Equal(expected, Sorted(main.pictureFileList))
+        Assert.Equal(folder, folderField.GetValue(main))
+    End Sub
+
+    ''' <summary>
+    ''' A tile's working folder with subdirectories, chosen while its working list is still empty.
+    ''' </summary>
+    <Fact>
+    Public Sub ATilesWorkingFolderFillsItsEmptyWorkingList()
+        Dim folder As String = MakeFolder("work", "x.png")
+        MakeFolder(Path.Combine("work", "sub"), "z.png")
+        frmblank.pictureFolder = MakeFolder("home", "h.png")
+        Dim tile As New frmblank(1) With {.MdiParent = main}
+        tile.Show()
+        MainWindowTests.AsPro(Sub()
+                                  ChooseFolder(tile.FolderBrowserDialog2, folder, "Yes")
+                                  tile.FolderToolStripMenuItem1.PerformClick()
+                              End Sub)
+        Assert.Equal({Path.Combine(folder, "sub", "z.png"), Path.Combine(folder, "x.png")}, Sorted(tile.pictureFileList2))
     End Sub
 
     <Fact>
