@@ -140,6 +140,30 @@ Public Class LayoutTests
     End Sub
 
     <Fact>
+    Public Sub FiveTilesInAThreeByTwoGridTileToTheEndAndClearTheirZoomMarks()
+        Dim zoom0 As Boolean = main.ZoomAspectRatioToolStripMenuItem.Checked, full0 As Boolean = main.FullAspectRatioToolStripMenuItem.Checked
+        Dim marked = Sub() main.MdiChildren.OfType(Of frmblank)().ToList().ForEach(Sub(tile) tile.zv = 1)
+        Try
+            For n As Integer = 1 To 5
+                Press(Keys.A)
+            Next
+            Assert.Equal(5, main.mdicount)
+            main.ZoomAspectRatioToolStripMenuItem.Checked = True
+            main.FullAspectRatioToolStripMenuItem.Checked = False
+            marked()
+            main.ToolStripMenuItem5a.PerformClick() ' tile: the zoom branch
+            Assert.All(main.MdiChildren.OfType(Of frmblank)(), Sub(tile) Assert.Equal(0, tile.zv))
+            marked()
+            main.ZoomAspectRatioToolStripMenuItem.PerformClick() ' tiles through TileWindows2
+            Assert.All(main.MdiChildren.OfType(Of frmblank)(), Sub(tile) Assert.Equal(0, tile.zv))
+        Finally
+            tiles.AddRange(main.MdiChildren.OfType(Of frmblank)())
+            main.ZoomAspectRatioToolStripMenuItem.Checked = zoom0
+            main.FullAspectRatioToolStripMenuItem.Checked = full0
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub OnTopSetsTopMostAndASecondPressClearsIt()
         main.OnTopIToolStripMenuItem.PerformClick()
         Assert.True(main.TopMost)
@@ -156,6 +180,11 @@ Public Class LayoutTests
         Dim shown = CType(cover.BackgroundImage, Bitmap)
         Assert.Equal(New Size(64, 48), shown.Size)
         Assert.Equal(Color.Red.ToArgb(), shown.GetPixel(10, 10).ToArgb())
+        Dim opacity0 As Double = cover.Opacity
+        cover.Opacity = 0.5
+        GetType(Control).GetMethod("OnMouseWheel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(cover, {New MouseEventArgs(MouseButtons.None, 0, 5, 5, -120)})
+        Assert.InRange(cover.Opacity, 0.44, 0.46) ' one notch down: 0.05
+        cover.Opacity = opacity0
         GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(cover, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
         Assert.False(cover.Visible)
         Assert.Empty(frmmp4tube.CoverBitMaps)

@@ -168,6 +168,29 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub ADiscBesideAnotherTileIsRefusedAndKeepsTheTilingMode()
+        OpenTile()
+        Dim tilevar0 As Integer = main.tilevar, message As String = Nothing
+        WhenShown(Of Form)(Sub(browser)
+                               main.FolderBrowserDialog4.SelectedPath = Path.GetTempPath()
+                               CType(browser.AcceptButton, Button).PerformClick()
+                               WhenShown(Of Form)(Sub(box)
+                                                      message = MessageOf(box)
+                                                      Press(box, "OK")
+                                                  End Sub)
+                           End Sub)
+        Try
+            main.tilevar = 1
+            AsPro(Sub() main.playdisc())
+            Assert.StartsWith("The DVD/Blu-ray disc player requires all other player instances to be closed", message)
+            Assert.Equal(1, main.tilevar)
+            Assert.Single(main.MdiChildren)
+        Finally
+            main.tilevar = tilevar0
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AddSequentialContentInsertsAFileAfterTheCurrentOne()
         ShowMain("a.png", "b.png", "c.png")
         main.ToolStripMenuItem1a.PerformClick()
@@ -286,7 +309,18 @@ Public Class MainWindowTests
                 Assert.Equal(capture.BufferCount, gif.GetFrameCount(Imaging.FrameDimension.Time))
                 Assert.Equal(New Size(40, 30), gif.Size)
             End Using
+            Assert.ThrowsAny(Of Exception)(Sub() capture.EncodeAnimatedGif(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"), "rec.gif")))
         End Using
         IO.File.Delete(file)
+        ' A copy of the screen that fails (here of no size) adds no frame.
+        Using capture As New gifFromScreen With {.FrameRate = 50, .CaptureSize = New Size(0, 0)}
+            capture.StartCapturing()
+            Dim until As Date = Date.Now.AddMilliseconds(300)
+            While Date.Now < until
+                Application.DoEvents()
+            End While
+            capture.StopCapturing()
+            Assert.Equal(0, capture.BufferCount)
+        End Using
     End Sub
 End Class
