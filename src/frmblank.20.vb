@@ -159,7 +159,7 @@ Partial Public Class frmblank
             ' parent's ToolStripMenuItem3a is clicked; otherwise only this window reloads its
             ' video.
             If loading <> 4 Then
-                If Me.WindowState = 0 Then
+                If Me.WindowState = FormWindowState.Normal Then
                     frmmp4tube.ToolStripMenuItem3a.PerformClick()
                 Else
                     loadvideo()
@@ -210,7 +210,7 @@ Partial Public Class frmblank
         ' Only the fallback browser is sized here, used when WebView2 is not installed. It fills
         ' the whole form from the origin in every window state and child count.
         If webviewinstalled = False Then
-            If Me.WindowState = 0 Then
+            If Me.WindowState = FormWindowState.Normal Then
                 If frmmp4tube.MdiChildren.Count = 1 Then
                     webbrowser1control.Width = Me.Width
                     webbrowser1control.Height = Me.Height
@@ -258,7 +258,7 @@ Partial Public Class frmblank
                 ' grid back.
                 If uimode = 0 Then
                     If frmmp4tube.MenuStrip2.Visible = True Then
-                        If Me.WindowState = 0 Then
+                        If Me.WindowState = FormWindowState.Normal Then
                             maximize()
                             hidegrid()
                         ElseIf Me.WindowState = FormWindowState.Maximized Then
@@ -269,7 +269,7 @@ Partial Public Class frmblank
                         If Me.WindowState = FormWindowState.Maximized Then
                             maximize()
                             bringbackgrid()
-                        ElseIf Me.WindowState = 0 Then
+                        ElseIf Me.WindowState = FormWindowState.Normal Then
                             maximize()
                             hidegrid()
                         End If

@@ -1463,7 +1463,7 @@ Partial Class frmblank
                 ' (refreshaspectratio) on one tick, then from 1 to 2 (fullaspectratio) on the
                 ' next, and here stays at 2. A square window showing non-square media starts the
                 ' sequence again; example: a 600 x 600 window with 1280 x 720 video.
-                If uimode = 0 AndAlso frmmp4tube.FullAspectRatioToolStripMenuItem.Checked = True AndAlso audiofiletypes() = False AndAlso Me.WindowState = 0 AndAlso frmmp4tube.MenuStrip2.Focused = False Then
+                If uimode = 0 AndAlso frmmp4tube.FullAspectRatioToolStripMenuItem.Checked = True AndAlso audiofiletypes() = False AndAlso Me.WindowState = FormWindowState.Normal AndAlso frmmp4tube.MenuStrip2.Focused = False Then
                     If AxWindowsMediaPlayer1.Visible = True AndAlso PictureBox1.Visible = False Then
                         ' This applies only while the player is playing or paused; the tall and
                         ' wide branches apply the same sequence.
@@ -1773,7 +1773,7 @@ Partial Class frmblank
                                             ' the menu items keep their previous state for this
                                             ' tick.
                                             If frmmp4tube.MenuStrip2.Focused = False Then
-                                                If Me.WindowState = 0 Then
+                                                If Me.WindowState = FormWindowState.Normal Then
                                                     If (webbrowser1control.Document.ActiveElement.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) OrElse webbrowser1control.Document.GetElementFromPoint(webbrowser1control.PointToClient(Control.MousePosition)).Id <> Nothing) AndAlso webbrowser1control.Visible = True Then
                                                         If webbrowser1control.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) AndAlso webbrowser1control.Document.Focused = False AndAlso webbrowser1control.Focused = False AndAlso Panel1.Focused = False Then
                                                             focuspanel()
@@ -1801,7 +1801,7 @@ Partial Class frmblank
                                             loadasetoffilesToolStripMenuItem14.Enabled = True
                                         Else
                                             If frmmp4tube.MenuStrip2.Focused = False Then
-                                                If Me.WindowState = 0 Then
+                                                If Me.WindowState = FormWindowState.Normal Then
                                                     If (webbrowser1control.Document.ActiveElement.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) OrElse webbrowser1control.Document.GetElementFromPoint(webbrowser1control.PointToClient(Control.MousePosition)).Id <> Nothing) AndAlso webbrowser1control.Visible = True Then
                                                         If webbrowser1control.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) AndAlso webbrowser1control.Document.Focused = False AndAlso webbrowser1control.Focused = False AndAlso Panel1.Focused = False Then
                                                             focuspanel()
@@ -1831,7 +1831,7 @@ Partial Class frmblank
                                         End If
                                     Else
                                         If frmmp4tube.MenuStrip2.Focused = False Then
-                                            If Me.WindowState = 0 Then
+                                            If Me.WindowState = FormWindowState.Normal Then
                                                 If (webbrowser1control.Document.ActiveElement.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) OrElse webbrowser1control.Document.GetElementFromPoint(webbrowser1control.PointToClient(Control.MousePosition)).Id <> Nothing) AndAlso webbrowser1control.Visible = True Then
                                                     If webbrowser1control.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) AndAlso webbrowser1control.Document.Focused = False AndAlso webbrowser1control.Focused = False AndAlso Panel1.Focused = False Then
                                                         focuspanel()
@@ -1861,7 +1861,7 @@ Partial Class frmblank
                                     End If
                                 Else
                                     If frmmp4tube.MenuStrip2.Focused = False Then
-                                        If Me.WindowState = 0 Then
+                                        If Me.WindowState = FormWindowState.Normal Then
                                             If (webbrowser1control.Document.ActiveElement.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) OrElse webbrowser1control.Document.GetElementFromPoint(webbrowser1control.PointToClient(Control.MousePosition)).Id <> Nothing) AndAlso webbrowser1control.Visible = True Then
                                                 If webbrowser1control.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) AndAlso webbrowser1control.Document.Focused = False AndAlso webbrowser1control.Focused = False AndAlso Panel1.Focused = False Then
                                                     focuspanel()
@@ -1891,7 +1891,7 @@ Partial Class frmblank
                                 End If
                             Else
                                 If frmmp4tube.MenuStrip2.Focused = False Then
-                                    If Me.WindowState = 0 Then
+                                    If Me.WindowState = FormWindowState.Normal Then
                                         If (webbrowser1control.Document.ActiveElement.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) OrElse webbrowser1control.Document.GetElementFromPoint(webbrowser1control.PointToClient(Control.MousePosition)).Id <> Nothing) AndAlso webbrowser1control.Visible = True Then
                                             If webbrowser1control.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) AndAlso webbrowser1control.Document.Focused = False AndAlso webbrowser1control.Focused = False AndAlso Panel1.Focused = False Then
                                                 focuspanel()
@@ -1921,7 +1921,7 @@ Partial Class frmblank
                             End If
                         Else
                             If frmmp4tube.MenuStrip2.Focused = False Then
-                                If Me.WindowState = 0 Then
+                                If Me.WindowState = FormWindowState.Normal Then
                                     If (webbrowser1control.Document.ActiveElement.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) OrElse webbrowser1control.Document.GetElementFromPoint(webbrowser1control.PointToClient(Control.MousePosition)).Id <> Nothing) AndAlso webbrowser1control.Visible = True Then
                                         If webbrowser1control.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) AndAlso webbrowser1control.Document.Focused = False AndAlso webbrowser1control.Focused = False AndAlso Panel1.Focused = False Then
                                             focuspanel()
@@ -1956,7 +1956,7 @@ Partial Class frmblank
                                     If frmmp4tube.registered = 1 Then
                                         If frmmp4tube.securityvar = 1 Then
                                             If frmmp4tube.MenuStrip2.Focused = False Then
-                                                If Me.WindowState = 0 Then
+                                                If Me.WindowState = FormWindowState.Normal Then
                                                     If (webbrowser1control.Document.ActiveElement.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) OrElse webbrowser1control.Document.GetElementFromPoint(webbrowser1control.PointToClient(Control.MousePosition)).Id <> Nothing) AndAlso webbrowser1control.Visible = True Then
                                                         If webbrowser1control.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) AndAlso webbrowser1control.Document.Focused = False AndAlso webbrowser1control.Focused = False AndAlso Panel1.Focused = False Then
                                                             focuspanel()
@@ -1990,7 +1990,7 @@ Partial Class frmblank
                                             loadasetoffilesToolStripMenuItem14.Enabled = True
                                         Else
                                             If frmmp4tube.MenuStrip2.Focused = False Then
-                                                If Me.WindowState = 0 Then
+                                                If Me.WindowState = FormWindowState.Normal Then
                                                     If (webbrowser1control.Document.ActiveElement.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) OrElse webbrowser1control.Document.GetElementFromPoint(webbrowser1control.PointToClient(Control.MousePosition)).Id <> Nothing) AndAlso webbrowser1control.Visible = True Then
                                                         If webbrowser1control.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) AndAlso webbrowser1control.Document.Focused = False AndAlso webbrowser1control.Focused = False AndAlso Panel1.Focused = False Then
                                                             focuspanel()
@@ -2023,7 +2023,7 @@ Partial Class frmblank
                                         End If
                                     Else
                                         If frmmp4tube.MenuStrip2.Focused = False Then
-                                            If Me.WindowState = 0 Then
+                                            If Me.WindowState = FormWindowState.Normal Then
                                                 If (webbrowser1control.Document.ActiveElement.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) OrElse webbrowser1control.Document.GetElementFromPoint(webbrowser1control.PointToClient(Control.MousePosition)).Id <> Nothing) AndAlso webbrowser1control.Visible = True Then
                                                     If webbrowser1control.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) AndAlso webbrowser1control.Document.Focused = False AndAlso webbrowser1control.Focused = False AndAlso Panel1.Focused = False Then
                                                         focuspanel()
@@ -2056,7 +2056,7 @@ Partial Class frmblank
                                     End If
                                 Else
                                     If frmmp4tube.MenuStrip2.Focused = False Then
-                                        If Me.WindowState = 0 Then
+                                        If Me.WindowState = FormWindowState.Normal Then
                                             If (webbrowser1control.Document.ActiveElement.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) OrElse webbrowser1control.Document.GetElementFromPoint(webbrowser1control.PointToClient(Control.MousePosition)).Id <> Nothing) AndAlso webbrowser1control.Visible = True Then
                                                 If webbrowser1control.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) AndAlso webbrowser1control.Document.Focused = False AndAlso webbrowser1control.Focused = False AndAlso Panel1.Focused = False Then
                                                     focuspanel()
@@ -2089,7 +2089,7 @@ Partial Class frmblank
                                 End If
                             Else
                                 If frmmp4tube.MenuStrip2.Focused = False Then
-                                    If Me.WindowState = 0 Then
+                                    If Me.WindowState = FormWindowState.Normal Then
                                         If (webbrowser1control.Document.ActiveElement.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) OrElse webbrowser1control.Document.GetElementFromPoint(webbrowser1control.PointToClient(Control.MousePosition)).Id <> Nothing) AndAlso webbrowser1control.Visible = True Then
                                             If webbrowser1control.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) AndAlso webbrowser1control.Document.Focused = False AndAlso webbrowser1control.Focused = False AndAlso Panel1.Focused = False Then
                                                 focuspanel()
@@ -2122,7 +2122,7 @@ Partial Class frmblank
                             End If
                         Else
                             If frmmp4tube.MenuStrip2.Focused = False Then
-                                If Me.WindowState = 0 Then
+                                If Me.WindowState = FormWindowState.Normal Then
                                     If (webbrowser1control.Document.ActiveElement.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) OrElse webbrowser1control.Document.GetElementFromPoint(webbrowser1control.PointToClient(Control.MousePosition)).Id <> Nothing) AndAlso webbrowser1control.Visible = True Then
                                         If webbrowser1control.ClientRectangle.Contains(webbrowser1control.PointToClient(Control.MousePosition)) AndAlso webbrowser1control.Document.Focused = False AndAlso webbrowser1control.Focused = False AndAlso Panel1.Focused = False Then
                                             focuspanel()

@@ -173,12 +173,11 @@ Partial Public Class frmmp4tube
             Dim a As frmblank = DirectCast(mychild, frmblank)
             If a.Panel1.Focused() = True Then
 
-                ' vbNormal has the value 0, the same as FormWindowState.Normal. A minimized child
-                ' therefore takes the else branch and is restored to normal.
-                If a.WindowState = vbNormal Then
+                ' A minimized child takes the else branch and is restored to normal.
+                If a.WindowState = FormWindowState.Normal Then
                     a.WindowState = FormWindowState.Maximized
                 Else
-                    a.WindowState = vbNormal
+                    a.WindowState = FormWindowState.Normal
                 End If
 
             End If
@@ -407,11 +406,10 @@ Partial Public Class frmmp4tube
 
                             i += 1
 
-                        ElseIf Me.WindowState = 0 Then
+                        ElseIf Me.WindowState = FormWindowState.Normal Then
 
-                            ' This branch runs when WindowState is 0, which is
-                            ' FormWindowState.Normal. Its margins match the maximized case except
-                            ' for the lone-child heights.
+                            ' This branch runs in the Normal state. Its margins match the
+                            ' maximized case except for the lone-child heights.
                             If ToolStrip2.Visible = False Then
 
                                 If Me.MdiChildren.Count = 1 Then
@@ -506,7 +504,7 @@ Partial Public Class frmmp4tube
 
                                         i += 1
 
-                                    ElseIf Me.WindowState = 0 Then
+                                    ElseIf Me.WindowState = FormWindowState.Normal Then
 
                                         If ToolStrip2.Visible = False Then
 
@@ -564,7 +562,7 @@ Partial Public Class frmmp4tube
                                         End If
 
                                         i += 1
-                                    ElseIf Me.WindowState = 0 Then
+                                    ElseIf Me.WindowState = FormWindowState.Normal Then
 
                                         If ToolStrip2.Visible = False Then
 
