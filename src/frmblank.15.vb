@@ -435,7 +435,7 @@ Partial Public Class frmblank
                                         pictureFileList.RemoveAt(selection + 1)
                                         ' A move leaves Count unchanged. The String result is
                                         ' converted back to Integer implicitly.
-                                        totalfilecount = pictureFileList.Count.ToString
+                                        totalfilecount = pictureFileList.Count
                                         selection = tmpval - 1
                                         loadsettings()
                                     Else
@@ -446,7 +446,7 @@ Partial Public Class frmblank
                                         ' Item before any change.
                                         pictureFileList.Insert(pictureFileList.Count, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(selection)
-                                        totalfilecount = pictureFileList.Count.ToString
+                                        totalfilecount = pictureFileList.Count
                                         selection = pictureFileList.Count - 1
                                         loadsettings()
                                     End If
@@ -455,7 +455,7 @@ Partial Public Class frmblank
                                         Dim tmpval As Integer = selection
                                         pictureFileList.Insert(selection - 1, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(selection + 1)
-                                        totalfilecount = pictureFileList.Count.ToString
+                                        totalfilecount = pictureFileList.Count
                                         playlistfilepath = ""
                                         selection = tmpval - 1
                                         loadsettings()
@@ -463,7 +463,7 @@ Partial Public Class frmblank
                                         Dim tmpval As Integer = selection
                                         pictureFileList.Insert(pictureFileList.Count, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(selection)
-                                        totalfilecount = pictureFileList.Count.ToString
+                                        totalfilecount = pictureFileList.Count
                                         playlistfilepath = ""
                                         selection = pictureFileList.Count - 1
                                         loadsettings()
@@ -477,7 +477,7 @@ Partial Public Class frmblank
                                         Dim tmpval As Integer = selection
                                         pictureFileList.Insert(selection - 1, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(selection + 1)
-                                        totalfilecount = pictureFileList.Count.ToString
+                                        totalfilecount = pictureFileList.Count
                                         playlistfilepath = ""
                                         selection = tmpval - 1
                                         loadsettings()
@@ -485,7 +485,7 @@ Partial Public Class frmblank
                                         Dim tmpval As Integer = selection
                                         pictureFileList.Insert(pictureFileList.Count, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(selection)
-                                        totalfilecount = pictureFileList.Count.ToString
+                                        totalfilecount = pictureFileList.Count
                                         playlistfilepath = ""
                                         selection = pictureFileList.Count - 1
                                         loadsettings()
@@ -518,7 +518,7 @@ Partial Public Class frmblank
                                         ' [b,a,c], with selection 1.
                                         pictureFileList.Insert(selection + 2, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(selection)
-                                        totalfilecount = pictureFileList.Count.ToString
+                                        totalfilecount = pictureFileList.Count
                                         selection = tmpval + 1
                                         loadsettings()
                                     Else
@@ -529,7 +529,7 @@ Partial Public Class frmblank
                                         ' throws from Item, which the outer Catch drops.
                                         pictureFileList.Insert(0, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(pictureFileList.Count - 1)
-                                        totalfilecount = pictureFileList.Count.ToString
+                                        totalfilecount = pictureFileList.Count
                                         selection = 0
                                         loadsettings()
                                     End If
@@ -538,7 +538,7 @@ Partial Public Class frmblank
                                         Dim tmpval As Integer = selection
                                         pictureFileList.Insert(selection + 2, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(selection)
-                                        totalfilecount = pictureFileList.Count.ToString
+                                        totalfilecount = pictureFileList.Count
                                         playlistfilepath = ""
                                         selection = tmpval + 1
                                         loadsettings()
@@ -546,7 +546,7 @@ Partial Public Class frmblank
                                         Dim tmpval As Integer = selection
                                         pictureFileList.Insert(0, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(pictureFileList.Count - 1)
-                                        totalfilecount = pictureFileList.Count.ToString
+                                        totalfilecount = pictureFileList.Count
                                         playlistfilepath = ""
                                         selection = 0
                                         loadsettings()
@@ -560,7 +560,7 @@ Partial Public Class frmblank
                                         Dim tmpval As Integer = selection
                                         pictureFileList.Insert(selection + 2, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(selection)
-                                        totalfilecount = pictureFileList.Count.ToString
+                                        totalfilecount = pictureFileList.Count
                                         playlistfilepath = ""
                                         selection = tmpval + 1
                                         loadsettings()
@@ -568,7 +568,7 @@ Partial Public Class frmblank
                                         Dim tmpval As Integer = selection
                                         pictureFileList.Insert(0, pictureFileList.Item(selection))
                                         pictureFileList.RemoveAt(pictureFileList.Count - 1)
-                                        totalfilecount = pictureFileList.Count.ToString
+                                        totalfilecount = pictureFileList.Count
                                         playlistfilepath = ""
                                         selection = 0
                                         loadsettings()

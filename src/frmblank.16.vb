@@ -28,7 +28,7 @@ Partial Public Class frmblank
                                     ' becomes 3. Insert throws if selection + 1 is greater than
                                     ' Count.
                                     pictureFileList.Insert(selection + 1, OpenFileDialog1.FileName.ToString)
-                                    totalfilecount = pictureFileList.Count.ToString
+                                    totalfilecount = pictureFileList.Count
                                     selection += 1
                                     loadsettings()
                                 End If
@@ -47,7 +47,7 @@ Partial Public Class frmblank
                                             pictureFileList.Add(AxWindowsMediaPlayer1.currentPlaylist(i).sourceURL)
                                         Next
                                         pictureFileList.Insert(playlistitemnumber, OpenFileDialog1.FileName.ToString)
-                                        totalfilecount = pictureFileList.Count.ToString
+                                        totalfilecount = pictureFileList.Count
                                         selection = playlistitemnumber
                                         ' Clearing the path leaves playlist mode, so later adds
                                         ' and removes use pictureFileList directly.
@@ -65,7 +65,7 @@ Partial Public Class frmblank
                                             pictureFileList.Add(AxWindowsMediaPlayer1.currentPlaylist(i).sourceURL)
                                         Next
                                         pictureFileList.Insert(playlistitemnumber, OpenFileDialog1.FileName.ToString)
-                                        totalfilecount = pictureFileList.Count.ToString
+                                        totalfilecount = pictureFileList.Count
                                         selection = playlistitemnumber
                                         playlistfilepath = ""
                                         loadsettings()
@@ -109,7 +109,7 @@ Partial Public Class frmblank
                                     ' loadsettings runs after the item is removed, so selection
                                     ' indexes the shortened list.
                                     pictureFileList.RemoveAt(currentselection1)
-                                    totalfilecount = pictureFileList.Count.ToString
+                                    totalfilecount = pictureFileList.Count
                                     loadsettings()
                                 End If
                             Else
@@ -131,7 +131,7 @@ Partial Public Class frmblank
                                         ' list branch.
                                         playlistfilepath = ""
                                         pictureFileList.RemoveAt(currentselection1)
-                                        totalfilecount = pictureFileList.Count.ToString
+                                        totalfilecount = pictureFileList.Count
                                         loadsettings()
                                     End If
 
@@ -149,7 +149,7 @@ Partial Public Class frmblank
                                         End If
                                         playlistfilepath = ""
                                         pictureFileList.RemoveAt(currentselection1)
-                                        totalfilecount = pictureFileList.Count.ToString
+                                        totalfilecount = pictureFileList.Count
                                         loadsettings()
                                     End If
                                 End If

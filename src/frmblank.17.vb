@@ -164,7 +164,7 @@ Partial Public Class frmblank
                         selection2 = pictureFileList2.IndexOf(pictureFileList(selection))
                         ' The count is turned into a string and assigned back to an Int32, so the
                         ' value stored equals pictureFileList.Count.
-                        Me.totalfilecount = pictureFileList.Count.ToString()
+                        Me.totalfilecount = pictureFileList.Count
                         filelocation = pictureFileList.Item(selection).ToString()
                         playlistitemnumber = selectedfile + 1 ''sets serial number
                     End If
@@ -205,7 +205,7 @@ Partial Public Class frmblank
                         AxWindowsMediaPlayer1.Enabled = True
                         selectedfile = selection
                         selection2 = pictureFileList2.IndexOf(pictureFileList(selection))
-                        Me.totalfilecount = pictureFileList.Count.ToString()
+                        Me.totalfilecount = pictureFileList.Count
                         filelocation = pictureFileList.Item(selection).ToString()
                         playlistitemnumber = selectedfile + 1 ''sets serial number
                         AxWindowsMediaPlayer1.URL = filelocation
@@ -229,7 +229,7 @@ Partial Public Class frmblank
                     Else
                         selectedfile = selection
                         selection2 = pictureFileList2.IndexOf(pictureFileList(selection))
-                        Me.totalfilecount = pictureFileList.Count.ToString()
+                        Me.totalfilecount = pictureFileList.Count
                         filelocation = pictureFileList.Item(selection).ToString()
                         playlistitemnumber = selectedfile + 1 ''sets serial number
                     End If
@@ -265,7 +265,7 @@ Partial Public Class frmblank
                         AxWindowsMediaPlayer1.Enabled = True
                         selectedfile = selection
                         selection2 = pictureFileList2.IndexOf(pictureFileList(selection))
-                        Me.totalfilecount = CInt(pictureFileList.Count.ToString())
+                        Me.totalfilecount = pictureFileList.Count
                         filelocation = pictureFileList.Item(selection).ToString()
                         playlistitemnumber = selectedfile + 1 ''sets serial number
                         AxWindowsMediaPlayer1.URL = filelocation
