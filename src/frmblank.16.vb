@@ -382,19 +382,19 @@ Partial Public Class frmblank
                         ' Append is False, so an existing file chosen in the dialog is
                         ' overwritten.
                         Dim fileWriter As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(SaveFileDialog1.FileName.ToString, False, fileEncoding)
-                        fileWriter.WriteLine("#EXTM3U".TrimEnd())
+                        fileWriter.WriteLine("#EXTM3U")
                         ' In list mode with an empty list, only the header is written.
                         If playlistfilepath = "" AndAlso pictureFileList.Count <> 0 Then
                             For i = 0 To pictureFileList.Count - 1
-                                fileWriter.WriteLine("".TrimEnd())
-                                fileWriter.WriteLine("#EXTINF:0,".TrimEnd())
-                                fileWriter.WriteLine(pictureFileList(i).TrimEnd().ToString())
+                                fileWriter.WriteLine("")
+                                fileWriter.WriteLine("#EXTINF:0,")
+                                fileWriter.WriteLine(pictureFileList(i).TrimEnd())
                             Next
                         ElseIf playlistfilepath <> "" Then
                             For i = 0 To AxWindowsMediaPlayer1.currentPlaylist.count - 1
-                                fileWriter.WriteLine("".TrimEnd())
-                                fileWriter.WriteLine("#EXTINF:0,".TrimEnd())
-                                fileWriter.WriteLine(AxWindowsMediaPlayer1.currentPlaylist(i).sourceURL.TrimEnd().ToString())
+                                fileWriter.WriteLine("")
+                                fileWriter.WriteLine("#EXTINF:0,")
+                                fileWriter.WriteLine(AxWindowsMediaPlayer1.currentPlaylist(i).sourceURL.TrimEnd())
                             Next
                         End If
                         fileWriter.Close()
