@@ -20,7 +20,7 @@ Partial Public Class frmblank
     End Sub
 
     ''' <summary>
-    ''' The file-type tests compare the current item's extension with the lists of frmblank.2.vb:
+    ''' The file-type tests compare the current item's extension with the lists of frmblank.Constructor.vb:
     ''' filelocation for audio and GIF, pictureFileList(selection) without a playlist file and
     ''' the player's current media with one. filetypes holds the items that Timer4 advances after
     ''' the slideshow interval, filetypes2 the still pictures shown in PictureBox1.
