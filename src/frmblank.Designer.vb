@@ -37,7 +37,7 @@ Partial Class frmblank
         Me.SortFolderToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AlphabeticalToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ChronologicalToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ByDirectoryToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ByFilesizeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ByFiletypeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RandomizedToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ReverseOrderToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -475,7 +475,7 @@ Partial Class frmblank
         '
         'SortFolderToolStripMenuItem
         '
-        Me.SortFolderToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AlphabeticalToolStripMenuItem, Me.ChronologicalToolStripMenuItem, Me.ByDirectoryToolStripMenuItem, Me.ByFiletypeToolStripMenuItem, Me.RandomizedToolStripMenuItem, Me.ReverseOrderToolStripMenuItem})
+        Me.SortFolderToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AlphabeticalToolStripMenuItem, Me.ChronologicalToolStripMenuItem, Me.ByFilesizeToolStripMenuItem, Me.ByFiletypeToolStripMenuItem, Me.RandomizedToolStripMenuItem, Me.ReverseOrderToolStripMenuItem})
         Me.SortFolderToolStripMenuItem.Name = "SortFolderToolStripMenuItem"
         Me.SortFolderToolStripMenuItem.Size = New System.Drawing.Size(252, 22)
         Me.SortFolderToolStripMenuItem.Text = "sort folder"
@@ -492,11 +492,11 @@ Partial Class frmblank
         Me.ChronologicalToolStripMenuItem.Size = New System.Drawing.Size(147, 22)
         Me.ChronologicalToolStripMenuItem.Text = "chronological"
         '
-        'ByDirectoryToolStripMenuItem
+        'ByFilesizeToolStripMenuItem
         '
-        Me.ByDirectoryToolStripMenuItem.Name = "ByDirectoryToolStripMenuItem"
-        Me.ByDirectoryToolStripMenuItem.Size = New System.Drawing.Size(147, 22)
-        Me.ByDirectoryToolStripMenuItem.Text = "by filesize"
+        Me.ByFilesizeToolStripMenuItem.Name = "ByFilesizeToolStripMenuItem"
+        Me.ByFilesizeToolStripMenuItem.Size = New System.Drawing.Size(147, 22)
+        Me.ByFilesizeToolStripMenuItem.Text = "by filesize"
         '
         'ByFiletypeToolStripMenuItem
         '

@@ -20,7 +20,7 @@ Imports System.Security.Cryptography
 Partial Public Class frmblank
     Inherits System.Windows.Forms.Form
 
-    Private Function SortByDIR() As List(Of String)
+    Private Function SortByFilesize() As List(Of String)
 
         Dim files = New List(Of FileInfo)()
 

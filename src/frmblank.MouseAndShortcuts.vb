@@ -597,7 +597,7 @@ continuemu:
         sortvar = 0
         sortfolder()
     End Sub
-    Private Sub ByDirectoryToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ByDirectoryToolStripMenuItem.Click
+    Private Sub ByFilesizeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ByFilesizeToolStripMenuItem.Click
         sortvar = 1
         sortfolder()
     End Sub

@@ -541,11 +541,11 @@ Partial Public Class frmblank
                     loadsettings()
                 End If
             End If
-        ElseIf sortvar = 2 Then 'directory
+        ElseIf sortvar = 2 Then 'file size
             If flpGridPanel.Visible = True OrElse playlistitemnumber = 0 OrElse playlistitemnumber <> 0 Then
                 filelistlot = 0
                 Dim list3 As New List(Of String)
-                list3 = SortByDIR().ToList
+                list3 = SortByFilesize().ToList
                 pictureFileList.Clear()
                 pictureFileList = list3.ToList
                 list3.Clear()

@@ -13,7 +13,7 @@ Partial Public Class frmblank
     Friend WithEvents ChronologicalToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ByFiletypeToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents RandomizedToolStripMenuItem As ToolStripMenuItem
-    Friend WithEvents ByDirectoryToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ByFilesizeToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ReverseOrderToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents BeginPlaylistToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ToolStripComboBox4 As ToolStripComboBox

@@ -97,7 +97,7 @@ Public Class TileJobTests
     Public Sub SortingBySizeLeavesOutAListedFileThatIsGone()
         Dim a = MakeFile("a.png"), b = MakeFile("b.png")
         Dim tile = OpenTile(1, New List(Of String) From {b, Path.Combine(folder, "gone.png"), a})
-        tile.ByDirectoryToolStripMenuItem.PerformClick()
+        tile.ByFilesizeToolStripMenuItem.PerformClick()
         Assert.Equal({a, b}, tile.pictureFileList)
     End Sub
 
