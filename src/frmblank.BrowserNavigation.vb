@@ -413,18 +413,16 @@ Partial Public Class frmblank
                             pictureFolder2 = FolderBrowserDialog2.SelectedPath
                             Try
                                 ' This first pass only walks the whole tree to see whether the
-                                ' search can finish. A failure sets ec, and the list is then not
-                                ' replaced by a recursive search.
-                                For Each foundFile As String In My.Computer.FileSystem.GetFiles(
-        pictureFolder2, FileIO.SearchOption.SearchAllSubDirectories, filetypes0)
-                                Next
+                                ' search can finish and finds any file. A failure or no file sets
+                                ' ec, and the list is then not replaced by a recursive search.
+                                If My.Computer.FileSystem.GetFiles(
+        pictureFolder2, FileIO.SearchOption.SearchAllSubDirectories, filetypes0).Count = 0 Then
+                                    ec = 1
+                                End If
                             Catch
                                 MsgBox("The selected folder contains too many subdirectories! Please choose a different folder.", vbExclamation, "")
                                 ec = 1
                             End Try
-                            If ec = 0 AndAlso My.Computer.FileSystem.GetFiles(pictureFolder2, FileIO.SearchOption.SearchAllSubDirectories, filetypes0).Count = 0 Then
-                                ec = 1
-                            End If
                             ' The second pass stores the files. The exits below happen only while
                             ' ec is still 0, so skipping the reset at the end does no harm.
                             If ec = 0 Then

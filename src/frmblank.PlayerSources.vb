@@ -378,17 +378,15 @@ Partial Public Class frmblank
                                         pictureFolder2 = FolderBrowserDialog2.SelectedPath
                                         Try
                                             ' This is a dry-run walk of the whole tree. Only the
-                                            ' exception matters; the files found are discarded.
-                                            For Each maxresults As String In My.Computer.FileSystem.GetFiles(pictureFolder2, FileIO.SearchOption.SearchAllSubDirectories, filetypes0)
-                                            Next
+                                            ' exception and the count matter; the files found are
+                                            ' discarded.
+                                            If My.Computer.FileSystem.GetFiles(pictureFolder2, FileIO.SearchOption.SearchAllSubDirectories, filetypes0).Count = 0 Then
+                                                ec = 1
+                                            End If
                                         Catch
                                             MsgBox("The selected folder contains too many subdirectories! Please choose a different folder.", MsgBoxStyle.Exclamation, "")
                                             ec = 1
                                         End Try
-
-                                        If ec = 0 AndAlso My.Computer.FileSystem.GetFiles(pictureFolder2, FileIO.SearchOption.SearchAllSubDirectories, filetypes0).Count = 0 Then
-                                            ec = 1
-                                        End If
 
                                         If ec = 0 Then
                                             ' This is a second full walk that actually fills the
