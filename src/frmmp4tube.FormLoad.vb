@@ -111,15 +111,22 @@ Partial Public Class frmmp4tube
 
     End Sub
 
-    Private Sub getieversion()
-        Dim Value As Object
+    ''' <summary>
+    ''' Internet Explorer's version from HKLM: svcUpdateVersion, or Version where that is missing.
+    ''' </summary>
+    Private Function ieversionvalue() As Object
         Using ieKey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Internet Explorer")
-            Value = ieKey.GetValue("svcUpdateVersion")
+            Dim Value As Object = ieKey.GetValue("svcUpdateVersion")
             If Value Is Nothing Then
                 Value = ieKey.GetValue("Version")
 
             End If
+            Return Value
         End Using
+    End Function
+
+    Private Sub getieversion()
+        Dim Value As Object = ieversionvalue()
         If Not Value Is Nothing Then
             '8.00.7600.16385
             Dim str = Value.ToString.Substring(0, Value.ToString.IndexOf("."c))
@@ -130,14 +137,7 @@ Partial Public Class frmmp4tube
     Private Sub selectnewieversion()
         Dim str As String = ""
         Dim out As Integer
-        Dim Value As Object
-        Using ieKey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Internet Explorer")
-            Value = ieKey.GetValue("svcUpdateVersion")
-            If Value Is Nothing Then
-                Value = ieKey.GetValue("Version")
-
-            End If
-        End Using
+        Dim Value As Object = ieversionvalue()
         If Not Value Is Nothing Then
             '8.00.7600.16385
             str = Value.ToString.Substring(0, Value.ToString.IndexOf("."c))
@@ -167,14 +167,7 @@ Partial Public Class frmmp4tube
         ' The value name must match the running exe's file name. Here "Branotix" becomes
         ' "branotix_pro", and ".exe" is added below.
         program = programname.Replace(" ", "_").ToLower & "_pro"
-        Dim Value As Object
-        Using ieKey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Internet Explorer")
-            Value = ieKey.GetValue("svcUpdateVersion")
-            If Value Is Nothing Then
-                Value = ieKey.GetValue("Version")
-
-            End If
-        End Using
+        Dim Value As Object = ieversionvalue()
         If Not Value Is Nothing Then
             '8.00.7600.16385
             str = Value.ToString.Substring(0, Value.ToString.IndexOf("."c))
