@@ -74,18 +74,20 @@ Partial Public Class frmblank
                             For Each Item As String In mycoll
                                 ' The extension test is a Contains on the lowercased name, so any
                                 ' name holding ".mp4" anywhere counts as video.
-                                If Item.ToLowerInvariant().Contains(".mp4") = True OrElse Item.ToLowerInvariant().Contains(".m4v") = True Then
-                                    BodyMode += "<A HREF=""" & galleryurl(Item) & """><video name=""media" & intvar3 & """><source src=""" & galleryurl(Item) & """></video></A>"
+                                Dim lowered As String = Item.ToLowerInvariant()
+                                Dim url As String = galleryurl(Item)
+                                If lowered.Contains(".mp4") = True OrElse lowered.Contains(".m4v") = True Then
+                                    BodyMode += "<A HREF=""" & url & """><video name=""media" & intvar3 & """><source src=""" & url & """></video></A>"
                                     ' intvar3 numbers only the video and audio elements, so images
                                     ' do not use up media names.
                                     intvar3 += 1
-                                ElseIf Item.ToLowerInvariant().Contains(".mp3") = True OrElse Item.ToLowerInvariant().Contains(".wav") = True OrElse Item.ToLowerInvariant().Contains(".m4a") = True Then
+                                ElseIf lowered.Contains(".mp3") = True OrElse lowered.Contains(".wav") = True OrElse lowered.Contains(".m4a") = True Then
                                     ' Audio files also use a video element, here with controls, so
                                     ' they can be played inside the page.
-                                    BodyMode += "<A HREF=""" & galleryurl(Item) & """><video controls name=""media" & intvar3 & """><source src=""" & galleryurl(Item) & """></video></A>"
+                                    BodyMode += "<A HREF=""" & url & """><video controls name=""media" & intvar3 & """><source src=""" & url & """></video></A>"
                                     intvar3 += 1
                                 Else
-                                    BodyMode += "<A HREF=""" & galleryurl(Item) & """><IMG SRC=""" & galleryurl(Item) & """></IMG></A>"
+                                    BodyMode += "<A HREF=""" & url & """><IMG SRC=""" & url & """></IMG></A>"
                                 End If
                             Next
 
