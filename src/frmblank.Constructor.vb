@@ -158,16 +158,12 @@ Partial Public Class frmblank
                 ' Open the registry key under HKEY_USERS
                 Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.Users.OpenSubKey(registryPath, True)
                 ' Check if the key is not null
-                If key Is Nothing Then
-                    ' This is caught by the outer Catch, so the constructor ends here without the
-                    ' WebView2 check.
-                    Throw New Exception("Registry key not found!")
+                If key IsNot Nothing Then
+                    ' GetValue returns Nothing when the value is missing, so settingsvar can be
+                    ' Nothing here.
+                    settingsvar = key.GetValue("CurrentEffectPreset")
+                    key.Close()
                 End If
-
-                ' GetValue returns Nothing when the value is missing, so settingsvar can be
-                ' Nothing here.
-                settingsvar = key.GetValue("CurrentEffectPreset")
-                key.Close()
 
 
                 Try
@@ -206,13 +202,10 @@ Partial Public Class frmblank
                 ' Open the registry key under HKEY_USERS
                 Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.Users.OpenSubKey(registryPath, True)
                 ' Check if the key is not null
-                If key Is Nothing Then
-                    ' This is caught by the outer Catch, so InitializeComponent below never runs
-                    ' and no player is created.
-                    Throw New Exception("Registry key not found!")
+                If key IsNot Nothing Then
+                    settingsvar = key.GetValue("CurrentEffectPreset")
+                    key.Close()
                 End If
-                settingsvar = key.GetValue("CurrentEffectPreset")
-                key.Close()
                 ' The player is created only when Media Foundation is present. If it is not,
                 ' myPlayer stays Nothing and the later calls on it fail inside their Catch blocks.
                 Try
