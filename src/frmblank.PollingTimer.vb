@@ -198,7 +198,7 @@ Partial Class frmblank
         Try
             If Control.MouseButtons.HasFlag(MouseButtons.XButton2) Then
                 If Panel1.Focused = True Then
-                    If Me.ClientRectangle.Contains(Me.PointToClient(Control.MousePosition)) = True AndAlso frmmp4tube.mdicount = frmmp4tube.MdiChildren.Count AndAlso var1 = 1 AndAlso var8 = 2 AndAlso AxAcroPDF1.Visible = True AndAlso NewGrid.Visible = False AndAlso loading = 7 Then
+                    If Me.ClientRectangle.Contains(Me.PointToClient(Control.MousePosition)) = True AndAlso frmmp4tube.mdicount = frmmp4tube.MdiChildren.Count AndAlso var1 = 1 AndAlso var8 = 1 AndAlso AxAcroPDF1.Visible = True AndAlso NewGrid.Visible = False AndAlso loading = 7 Then
                         closevar = 1
                         Me.Close()
                         var8 = 0
@@ -216,7 +216,7 @@ Partial Class frmblank
 
             If Control.MouseButtons.HasFlag(MouseButtons.XButton1) Then
                 If Panel1.Focused = True Then
-                    If Me.ClientRectangle.Contains(Me.PointToClient(Control.MousePosition)) = True AndAlso frmmp4tube.mdicount = frmmp4tube.MdiChildren.Count AndAlso var1 = 1 AndAlso var8 = 2 AndAlso AxAcroPDF1.Visible = True AndAlso NewGrid.Visible = False AndAlso loading = 7 Then
+                    If Me.ClientRectangle.Contains(Me.PointToClient(Control.MousePosition)) = True AndAlso frmmp4tube.mdicount = frmmp4tube.MdiChildren.Count AndAlso var1 = 1 AndAlso var8 = 1 AndAlso AxAcroPDF1.Visible = True AndAlso NewGrid.Visible = False AndAlso loading = 7 Then
                         frmmp4tube.ToolStripMenuItem1a.PerformClick()
                         var8 = 0
 
