@@ -464,25 +464,25 @@ Partial Public Class frmmp4tube
                     With CType(ff, frmblank)
                         If ToolStrip2.Visible = True Then
                             If WindowState = FormWindowState.Normal Then
-                                ' Width applies the child's arw / arh ratio to a share of the
-                                ' client height, and height applies the inverse ratio to a share
-                                ' of the width. With arw 400, arh 300, a 1200 x 800 client and 3
-                                ' by 2 cells, wa = 4/3 * (800 / 3 * 0.99 - 28), about 315, and ha
-                                ' = 3/4 * (1200 / 2 * 0.99 - 28), about 424. An arw or arh of 0
-                                ' makes the ratio unusable, so the assignment throws and the Catch
-                                ' leaves the remaining children as they were.
-                                wa = (.arw / .arh) * ((MdiChildren(r).MdiParent.ClientSize.Height / rowquantity * 0.99) - 28)
-                                ha = (.arh / .arw) * ((MdiChildren(r).MdiParent.ClientSize.Width / columnquantity * 0.99) - 28)
+                                ' Width applies the child's arw / arh ratio to a cell's height,
+                                ' and height applies the inverse ratio to a cell's width. With arw
+                                ' 400, arh 300, a 1200 x 800 client and 3 across by 2 down, wa =
+                                ' 4/3 * (800 / 2 * 0.99 - 28), about 491, and ha = 3/4 * (1200 /
+                                ' 3 * 0.99 - 28), 276. An arw or arh of 0 makes the ratio
+                                ' unusable, so the assignment throws and the Catch leaves the
+                                ' remaining children as they were.
+                                wa = (.arw / .arh) * ((MdiChildren(r).MdiParent.ClientSize.Height / columnquantity * 0.99) - 28)
+                                ha = (.arh / .arw) * ((MdiChildren(r).MdiParent.ClientSize.Width / rowquantity * 0.99) - 28)
                             ElseIf WindowState = FormWindowState.Maximized Then
-                                wa = (.arw / .arh) * ((MdiChildren(r).MdiParent.ClientSize.Height / rowquantity * 0.99) - 28)
+                                wa = (.arw / .arh) * ((MdiChildren(r).MdiParent.ClientSize.Height / columnquantity * 0.99) - 28)
                                 ha = (.arh / .arw) * ((MdiChildren(r).MdiParent.ClientSize.Width / rowquantity * 0.99) - 28)
                             End If
                         Else
                             If WindowState = FormWindowState.Normal Then
-                                wa = (.arw / .arh) * ((MdiChildren(r).MdiParent.ClientSize.Height / rowquantity * 0.99) - 28)
-                                ha = (.arh / .arw) * ((MdiChildren(r).MdiParent.ClientSize.Width / columnquantity * 0.99) - 28)
+                                wa = (.arw / .arh) * ((MdiChildren(r).MdiParent.ClientSize.Height / columnquantity * 0.99) - 28)
+                                ha = (.arh / .arw) * ((MdiChildren(r).MdiParent.ClientSize.Width / rowquantity * 0.99) - 28)
                             ElseIf WindowState = FormWindowState.Maximized Then
-                                wa = (.arw / .arh) * ((MdiChildren(r).MdiParent.ClientSize.Height / rowquantity * 0.99) - 28)
+                                wa = (.arw / .arh) * ((MdiChildren(r).MdiParent.ClientSize.Height / columnquantity * 0.99) - 28)
                                 ha = (.arh / .arw) * ((MdiChildren(r).MdiParent.ClientSize.Width / rowquantity * 0.99) - 28)
                             End If
                         End If

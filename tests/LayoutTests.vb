@@ -164,6 +164,28 @@ Public Class LayoutTests
     End Sub
 
     <Fact>
+    Public Sub RandomAspectRatioKeepsAWideStoredSizeWide()
+        Dim size0 As Size = main.ClientSize, random0 As Boolean = main.RandomAspectRatioToolStripMenuItem.Checked
+        Try
+            main.ClientSize = New Size(1100, 500)
+            For n As Integer = 1 To 3
+                Press(Keys.A)
+            Next
+            main.RandomAspectRatioToolStripMenuItem.PerformClick() ' ticks Random alone
+            For Each tile As frmblank In main.MdiChildren
+                tile.arw = 400
+                tile.arh = 300
+            Next
+            main.ClientSize = New Size(1100, 550) ' the resize applies the stored sizes: 3 across, 1 down
+            Assert.All(main.MdiChildren, Sub(tile) Assert.True(tile.Width > tile.Height, tile.Size.ToString()))
+        Finally
+            tiles.AddRange(main.MdiChildren.OfType(Of frmblank)())
+            main.RandomAspectRatioToolStripMenuItem.Checked = random0
+            main.ClientSize = size0
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub OnTopSetsTopMostAndASecondPressClearsIt()
         main.OnTopIToolStripMenuItem.PerformClick()
         Assert.True(main.TopMost)
