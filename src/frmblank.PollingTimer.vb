@@ -2756,7 +2756,7 @@ Partial Class frmblank
                     pausevar = 0
                     AxWindowsMediaPlayer1.Ctlcontrols.play()
                 ElseIf AxWindowsMediaPlayer1.playState = WMPLib.WMPPlayState.wmppsPlaying AndAlso pausevar = 1 AndAlso uimode = 0 Then
-                    pausevar = 0
+                    pausevar = 1
                     AxWindowsMediaPlayer1.Ctlcontrols.pause()
 
                 ElseIf AxWindowsMediaPlayer1.playState = WMPLib.WMPPlayState.wmppsPaused AndAlso pausevar = 0 AndAlso uimode = 1 Then

@@ -62,6 +62,16 @@ Public Class TileTests
         Assert.False(tile.PictureBox1.Visible)
         Assert.Equal(video, tile.AxWindowsMediaPlayer1.URL)
         Assert.Equal(WMPLib.WMPPlayState.wmppsPlaying, tile.AxWindowsMediaPlayer1.playState)
+        ' A pause asked for while the item stands stopped: the tick starts it, pauses it again,
+        ' and the pause holds on the ticks after.
+        tile.AxWindowsMediaPlayer1.Ctlcontrols.stop()
+        tile.PausePlayToolStripMenuItem.PerformClick()
+        Dim until As Date = Date.Now.AddMilliseconds(300)
+        While Date.Now < until
+            Application.DoEvents()
+        End While
+        Assert.Equal(WMPLib.WMPPlayState.wmppsPaused, tile.AxWindowsMediaPlayer1.playState)
+        Assert.True(tile.PausePlayToolStripMenuItem.Checked)
     End Sub
 
     <Fact>
