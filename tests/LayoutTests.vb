@@ -97,11 +97,7 @@ Public Class LayoutTests
         Press(Keys.Enter)
         Assert.True(main.SlideshowAllEnterToolStripMenuItem.Checked)
         Assert.Equal(4000, main.Timer2.Interval) ' unregistered: two seconds a tile
-        Dim until As Date = Date.Now.AddSeconds(8)
-        While Date.Now < until AndAlso shown.Any(Function(tile) tile.selection = 0)
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
+        MainWindowTests.Pump(8, Function() shown.All(Function(tile) tile.selection <> 0))
         Assert.All(shown, Sub(tile)
                               Assert.Equal(1, tile.selection)
                               Assert.Equal(files(1), tile.PictureBox1.ImageLocation)

@@ -64,6 +64,25 @@ Public Class MainWindowTests
     End Sub
 
     ''' <summary>
+    ''' Runs the message loop until done gives True or the seconds are up. DoEvents returns only
+    ''' once no message waits, and under Mono the tiles' 1 ms timers can keep the queue of a shown
+    ''' main window full for minutes.
+    ''' </summary>
+    Friend Shared Sub Pump(seconds As Double, Optional done As Func(Of Boolean) = Nothing)
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Dim pumping As New ApplicationContext()
+        Dim poll As New Timer With {.Interval = 20}
+        AddHandler poll.Tick, Sub()
+                                  If Date.Now >= until OrElse (done IsNot Nothing AndAlso done()) Then
+                                      poll.Dispose()
+                                      pumping.ExitThread()
+                                  End If
+                              End Sub
+        poll.Start()
+        Application.Run(pumping)
+    End Sub
+
+    ''' <summary>
     ''' Runs action on the first modal T once a modal call has shown it.
     ''' </summary>
     Friend Shared Sub WhenShown(Of T As Form)(action As Action(Of T))
@@ -107,11 +126,22 @@ Public Class MainWindowTests
 
     ''' <summary>
     ''' Answers the next file dialog (Mono's own form) with the files, then runs andThen.
+    ''' Mono's file view makes thumbnails of pictures on a thread that calls Invoke while it
+    ''' holds a lock that closing the dialog waits for, so a quick answer could hang; the
+    ''' thumbnails are stopped here without that lock.
     ''' </summary>
     Friend Shared Sub Choose(files As String(), Optional andThen As Action = Nothing)
         WhenShown(Of Form)(Sub(dialog)
                                Dim name = dialog.Controls.OfType(Of ComboBox)().Single(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
                                name.Text = If(files.Length = 1, files(0), String.Join(" ", files.Select(Function(f) """" & f & """")))
+                               Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                               Dim view As Control = dialog.Controls.OfType(Of Control)().Single(Function(c) c.GetType().Name = "MWFFileView")
+                               Dim creator = view.GetType().GetField("thumbCreator", flags)
+                               Dim thumbnails = creator.GetValue(view)
+                               If thumbnails IsNot Nothing Then
+                                   thumbnails.GetType().GetField("stopped", flags).SetValue(thumbnails, True)
+                                   creator.SetValue(view, Nothing)
+                               End If
                                andThen?.Invoke()
                                CType(dialog.AcceptButton, Button).PerformClick()
                            End Sub)
@@ -138,7 +168,7 @@ Public Class MainWindowTests
         main.ToolStripMenuItem1a.PerformClick()
         Choose({red})
         DirectCast(main.MdiChildren.Single(), frmblank).OpenFileLToolStripMenuItem.PerformClick()
-        Application.DoEvents()
+        Pump(0.3)
         Dim opened = DirectCast(main.MdiChildren.Last(), frmblank)
         Assert.Equal(2, main.MdiChildren.Length)
         Assert.True(opened.Visible)
@@ -152,10 +182,7 @@ Public Class MainWindowTests
         main.ToolStripMenuItem1a.PerformClick()
         main.ToolStripMenuItem1a.PerformClick()
         main.FullAspectRatioToolStripMenuItem.PerformClick()
-        Dim until As Date = Date.Now.AddSeconds(3)
-        While Date.Now < until AndAlso main.MdiChildren.OfType(Of frmblank)().Any(Function(tile) tile.var5 < 2)
-            Application.DoEvents()
-        End While
+        Pump(3, Function() main.MdiChildren.OfType(Of frmblank)().All(Function(tile) tile.var5 >= 2))
         Dim area As Rectangle = main.Controls.OfType(Of MdiClient)().Single().ClientRectangle
         Try
             For Each tile In main.MdiChildren
