@@ -325,10 +325,7 @@ Public Class MainWindowTests
         Dim file As String = Path.GetTempFileName()
         Using capture As New gifFromScreen With {.FrameRate = 50, .CaptureSize = New Size(40, 30)}
             capture.StartCapturing()
-            Dim until As Date = Date.Now.AddMilliseconds(500)
-            While Date.Now < until
-                Application.DoEvents()
-            End While
+            Pump(0.5)
             capture.StopCapturing()
             Assert.True(capture.BufferCount >= 2)
             capture.EncodeAnimatedGif(file)
@@ -342,10 +339,7 @@ Public Class MainWindowTests
         ' A copy of the screen that fails (here of no size) adds no frame.
         Using capture As New gifFromScreen With {.FrameRate = 50, .CaptureSize = New Size(0, 0)}
             capture.StartCapturing()
-            Dim until As Date = Date.Now.AddMilliseconds(300)
-            While Date.Now < until
-                Application.DoEvents()
-            End While
+            Pump(0.3)
             capture.StopCapturing()
             Assert.Equal(0, capture.BufferCount)
         End Using

@@ -66,10 +66,7 @@ Public Class TileTests
         ' and the pause holds on the ticks after.
         tile.AxWindowsMediaPlayer1.Ctlcontrols.stop()
         tile.PausePlayToolStripMenuItem.PerformClick()
-        Dim until As Date = Date.Now.AddMilliseconds(300)
-        While Date.Now < until
-            Application.DoEvents()
-        End While
+        MainWindowTests.Pump(0.3)
         Assert.Equal(WMPLib.WMPPlayState.wmppsPaused, tile.AxWindowsMediaPlayer1.playState)
         Assert.True(tile.PausePlayToolStripMenuItem.Checked)
     End Sub
@@ -174,10 +171,7 @@ Public Class TileTests
         MainWindowTests.WhenShown(Of Form)(Sub(box) MainWindowTests.Press(box, "No"))
         tile.IndividualSlideshowWToolStripMenuItem1.PerformClick()
         Assert.True(tile.Timer2.Enabled)
-        Dim until As Date = Date.Now.AddSeconds(5)
-        While Date.Now < until AndAlso tile.PictureBox1.ImageLocation = first
-            Application.DoEvents()
-        End While
+        MainWindowTests.Pump(5, Function() tile.PictureBox1.ImageLocation <> first)
         Assert.Contains(tile.PictureBox1.ImageLocation, files.Where(Function(f) f <> first))
     End Sub
 
